@@ -19,9 +19,9 @@ Public Class AppBarForm
                             AppBarModule.Manager.RealignDock()
                             ' The main window copies the bar rectangle. For example, Left 0 and
                             ' Right 250 give a width of 250.
-                            HostServices.AppContext.AppContext.MainWindow.Location = New Point(AppBarModule.Manager.GetDockRect.Left, AppBarModule.Manager.GetDockRect.Top)
-                            HostServices.AppContext.AppContext.MainWindow.Size = New Size(AppBarModule.Manager.GetDockRect.Right - AppBarModule.Manager.GetDockRect.Left, AppBarModule.Manager.GetDockRect.Bottom - AppBarModule.Manager.GetDockRect.Top)
-                            HostServices.AppContext.AppContext.MainWindow.SyncHoverWindow()
+                            My.Forms.MainForm.Location = New Point(AppBarModule.Manager.GetDockRect.Left, AppBarModule.Manager.GetDockRect.Top)
+                            My.Forms.MainForm.Size = New Size(AppBarModule.Manager.GetDockRect.Right - AppBarModule.Manager.GetDockRect.Left, AppBarModule.Manager.GetDockRect.Bottom - AppBarModule.Manager.GetDockRect.Top)
+                            My.Forms.MainForm.SyncHoverWindow()
                         Case 2 'ABN_FULLSCREENAPP
                         Case 3 'ABN_WINDOWARRANGE
                     End Select

@@ -139,7 +139,7 @@ Public Class AppBarManager
     ''' <summary>
     ''' Dock and Undock test Edge against Floating (997) to decide whether the bar is registered.
     ''' </summary>
-    Private barData As AppBarData
+    Private barData As AppBarData = New AppBarData(AppBarModule.DockSide.Floating)
 
     ''' <summary>
     ''' Zero until Dock runs. WndProc compares incoming messages with this id.
@@ -159,7 +159,7 @@ Public Class AppBarManager
             Case AppBarModule.DockSide.Right
                 barData.Bounds.Left = barData.Bounds.Right - X
             Case Else
-                ShowMessage("err:不明なエラー", MsgBoxStyle.Critical, HostServices.AppContext.AppInfo.Info.Title, 0)
+                ShowMessage("err:不明なエラー", MsgBoxStyle.Critical, My.Application.Info.Title, 0)
         End Select
         ' QueryPos must come before SetPos. The shell may adjust Bounds in QueryPos, and SetPos
         ' then uses the adjusted rectangle.
@@ -220,7 +220,7 @@ Public Class AppBarManager
                 barData.Bounds.Right = barData.Bounds.Right
                 barData.Bounds.Left = uMonitor.Right - currentsize
             Case Else
-                ShowMessage("err:不明なエラー", MsgBoxStyle.Critical, HostServices.AppContext.AppInfo.Info.Title, 0)
+                ShowMessage("err:不明なエラー", MsgBoxStyle.Critical, My.Application.Info.Title, 0)
         End Select
         SHAppBarMessage(AppBarMessage.QueryPos, barData)
         SHAppBarMessage(AppBarMessage.SetPos, barData)
@@ -249,7 +249,7 @@ Public Class AppBarManager
         End If
 
         ' Shell notifications go to the AppBarWindow handle, not to the main window.
-        barData.WindowHandle = HostServices.AppContext.AppContext.AppBarWindow.Handle
+        barData.WindowHandle = My.Forms.AppBarForm.Handle
         CallbackMessage = RegisterWindowMessage("nanndemoiikaramojiretsuwoIDnisuru")
         barData.CallbackMessage = CallbackMessage
 

@@ -21,7 +21,7 @@ Public Class AppSettings
         'にあるので
         '(SaveSettingの引数で指定する):(マイコンピュータを形成するサブキー"VB and VBA Program Settings"):部分が
         'キー名(subkey)となって、以降SaveSetting、GetSettingではキー名、セクション名(section)、設定名(key)の3つのパラメータを指定して値の保存、読み込みをする。
-        Dim AssemblyName As String = HostServices.AppContext.AppInfo.Info.AssemblyName
+        Dim AssemblyName As String = My.Application.Info.AssemblyName
         ' TopMost is stored as "1" or "0". Any other integer reads back as False.
         TopMost = (Integer.Parse(GetSetting(AssemblyName, "state", "TopMost", "0")) = 1)
         Width = Integer.Parse(GetSetting(AssemblyName, "state\main", "Width", "300"))
@@ -30,14 +30,14 @@ Public Class AppSettings
         Top = Integer.Parse(GetSetting(AssemblyName, "state\main", "Top", "0"))
 
         ' The number is cast to DockSide without a range check, so any stored integer is accepted.
-        AppMode = CType(Integer.Parse(GetSetting(HostServices.AppContext.AppInfo.Info.AssemblyName, "state\main", "AppMode", CInt(AppBarModule.DockSide.Floating).ToString())), AppBarModule.DockSide)
+        AppMode = CType(Integer.Parse(GetSetting(My.Application.Info.AssemblyName, "state\main", "AppMode", CInt(AppBarModule.DockSide.Floating).ToString())), AppBarModule.DockSide)
     End Sub
 
     ''' <summary>
     ''' The app name, sections and key names must match the ones the constructor reads.
     ''' </summary>
     Friend Sub SaveSettings()
-        Dim AssemblyName As String = HostServices.AppContext.AppInfo.Info.AssemblyName
+        Dim AssemblyName As String = My.Application.Info.AssemblyName
 
         'VBの設定を保存している場所は
         'レジストリ

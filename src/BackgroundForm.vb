@@ -4,7 +4,7 @@
 Public Class BackgroundForm
     Private Sub BackgroundForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.BackColor = AppGlobals.ActiveTheme.BackgroundColor
-        Me.Text = HostServices.AppContext.AppInfo.Info.Title
+        Me.Text = My.Application.Info.Title
     End Sub
 
     ''' <summary>
@@ -12,11 +12,11 @@ Public Class BackgroundForm
     ''' the main window.
     ''' </summary>
     Private Sub BackgroundForm_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
-        HostServices.AppContext.AppContext.MainWindow.OnFormKeyUp(sender, e)
+        My.Forms.MainForm.OnFormKeyUp(sender, e)
     End Sub
 
     Private Sub BackgroundForm_KeyUp(sender As Object, e As KeyEventArgs) Handles Me.KeyUp
-        HostServices.AppContext.AppContext.MainWindow.OnFormKeyUp(sender, e)
+        My.Forms.MainForm.OnFormKeyUp(sender, e)
     End Sub
 
     Private Sub BackgroundForm_Paint(sender As Object, e As PaintEventArgs) Handles Me.Paint

@@ -58,7 +58,7 @@ Public Class DisplaySettings
   Friend Sub LoadSettings(Optional ByVal useDummy As Boolean = False)
 
     ' 初期色
-    Dim appName As String = HostServices.AppContext.AppInfo.Info.AssemblyName
+    Dim appName As String = My.Application.Info.AssemblyName
     ' GetSetting and SaveSetting keep values in the current user's registry under the application
     ' name and this section. A key that does not exist returns the default given as the last
     ' argument.
@@ -142,7 +142,7 @@ Public Class DisplaySettings
   Friend Sub SaveSettings()
     ' The application name and section must match LoadSettings, or the saved values are not found
     ' on the next load.
-    Dim appName As String = HostServices.AppContext.AppInfo.Info.AssemblyName
+    Dim appName As String = My.Application.Info.AssemblyName
     Dim sectionName As String = "option"
     ' Booleans are written as "1" and "0", the only forms LoadSettings maps back to True and
     ' False.

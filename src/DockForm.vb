@@ -5,11 +5,11 @@ Public Class DockForm
     Friend Property ShowHelpText As Boolean = False
 
     Private Sub DockForm_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
-        HostServices.AppContext.AppContext.MainWindow.OnFormKeyUp(sender, e)
+        My.Forms.MainForm.OnFormKeyUp(sender, e)
     End Sub
 
     Private Sub DockForm_KeyUp(sender As Object, e As KeyEventArgs) Handles Me.KeyUp
-        HostServices.AppContext.AppContext.MainWindow.OnFormKeyUp(sender, e)
+        My.Forms.MainForm.OnFormKeyUp(sender, e)
     End Sub
 
     Private Sub DockForm_Paint(sender As Object, e As PaintEventArgs) Handles Me.Paint

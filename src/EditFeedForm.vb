@@ -64,7 +64,7 @@ Public Class EditFeedForm
 
     Private Sub CopyUrlMenuItem_Click(sender As Object, e As EventArgs) Handles CopyUrlMenuItem.Click
         If Me.UrlBox.Text <> "" Then
-            HostServices.AppContext.ClipboardService.Clipboard.SetText(Me.UrlBox.Text)
+            My.Computer.Clipboard.SetText(Me.UrlBox.Text)
         End If
     End Sub
 
@@ -105,7 +105,7 @@ Public Class EditFeedForm
         Try
             Me.CopyMenuItem.Enabled = CType(Me.ActiveControl, TextBox).SelectionLength > 0
             Me.CutMenuItem.Enabled = Me.CopyMenuItem.Enabled
-            Me.PasteMenuItem.Enabled = HostServices.AppContext.ClipboardService.Clipboard.ContainsText
+            Me.PasteMenuItem.Enabled = My.Computer.Clipboard.ContainsText
         Catch ex As Exception
 
         End Try

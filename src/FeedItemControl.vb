@@ -173,7 +173,7 @@ Public Class FeedItemControl
 
 #Region "イベントハンドラ"
 
-    Private Sub FeedItemControl_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub FeedItemControl_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         Dim i_BrushBackground As Brush = Nothing
         Dim i_Fnt As Font = Nothing
         Dim i_BrushFore As Brush = Nothing
@@ -253,7 +253,7 @@ Public Class FeedItemControl
         End Try
     End Sub
 
-    Private Sub FeedItemControl_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub FeedItemControl_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseClick
         ' Only a left click inside the hotspot on a row with a link opens it.
         If e.Button = MouseButtons.Left AndAlso m_url <> "" AndAlso (e.X >= m_hotspot.Left And e.X <= m_hotspot.Right And e.Y >= m_hotspot.Top And e.Y <= m_hotspot.Bottom) Then
             Dim i_Uri As Uri = Nothing
@@ -265,7 +265,7 @@ Public Class FeedItemControl
         End If
     End Sub
 
-    Private Sub FeedItemControl_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub FeedItemControl_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
         If m_url <> "" Then
             If m_IsNewItem Then
                 If e.X < m_hotspot.Left Or e.X > m_hotspot.Right Or e.Y < m_hotspot.Top Or e.Y > m_hotspot.Bottom Then
@@ -284,7 +284,7 @@ Public Class FeedItemControl
     ''' <summary>
     ''' MouseMove stops firing outside the control, so leaving it must clear the hover state here.
     ''' </summary>
-    Private Sub FeedItemControl_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FeedItemControl_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.MouseLeave
         If m_IsNewItem Then
             m_IsNewItem = False
             Me.Cursor = Cursors.IBeam

@@ -70,7 +70,7 @@ Public Class FeedPanel
             If intHeight < Me.picTitle.Height Then
                 intHeight = Me.picTitle.Height
             End If
-            Return intHeight + 2 + 2 * AppGlobals.ActiveTheme.FrameWidth
+            Return intHeight + 2 + 2 * AppGlobals.ActiveTheme.TitleTopAndBottomMargin
         End Get
     End Property
 
@@ -79,7 +79,7 @@ Public Class FeedPanel
     '*****************************************************
     Friend ReadOnly Property FeedUrl() As String
         Get
-            Return _session.Options.Url
+            Return _session.Options.Route
         End Get
     End Property
 
@@ -88,13 +88,13 @@ Public Class FeedPanel
     '*****************************************************
     Private ReadOnly Property strFeedName_Es() As String
         Get
-            If _session.Options.UserTitle Then
-                Return _session.Options.Title
+            If _session.Options.ShowImages Then
+                Return _session.Options.Host
             End If
-            If _session.Credentials.Title = "" Then
-                Return _session.Options.Url
+            If _session.Credentials.UserName = "" Then
+                Return _session.Options.Route
             End If
-            Return _session.Credentials.Title
+            Return _session.Credentials.UserName
         End Get
     End Property
 
@@ -107,7 +107,7 @@ Public Class FeedPanel
 
         If GetStart Then                '新規読み込み時
             Call CalcHeight()            'コントロールの高さを計算
-            Me._session.Range.LastGet = Date.MinValue '最終取得日時-未取得である旨を表す
+            Me._session.Range.Start = Date.MinValue '最終取得日時-未取得である旨を表す
             Me.timGet.Interval = 1      'すぐに開始
             Me.timGet.Enabled = True    'タイマースタート
         Else
@@ -125,7 +125,7 @@ Public Class FeedPanel
         'フィード情報の取得前処理
         Dim blnCancel As Boolean = False        'この取得をキャンセルする場合、Trueにできます
         Dim strWork As String
-        RaiseEvent BeforeFetch(Me, _session.Options.Url, blnCancel)
+        RaiseEvent BeforeFetch(Me, _session.Options.Route, blnCancel)
 
         If blnCancel Then
             Me.timGet.Interval = 3000                 '3秒後に再チェック
@@ -134,11 +134,11 @@ Public Class FeedPanel
         End If
 
         '処理続行
-        Me._session.Range.IsGetProcNeedSoon = False
+        Me._session.Range.IsRead = False
         Me._session.OldItems = Me._session.Items          '取得前の表示中記事を保持
-        strWork = _session.Options.Url
+        strWork = _session.Options.Route
         '取得URL=キャッシュなし
-        If _session.Options.UrlGetNoCache Then
+        If _session.Options.SortDescending Then
             strWork = strWork & IIf(strWork.IndexOf("?") = -1, "?", "&").ToString & "DummyForNocache=" & Now.ToString("yyyyMMddhhmmss")
         End If
 
@@ -176,12 +176,12 @@ Public Class FeedPanel
         arrEntries(intIndex) = New FeedItemControl()    '一つの項目
         With arrEntries(intIndex)
             .Name = intIndex.ToString                       '識別名(任意)
-            .SetItem(strTitle, strUrl, dtmPostDate, _session.Options.OpenAtBrowser, blnIsDanger, blnDummy)   '取得した情報を格納
+            .SetItem(strTitle, strUrl, dtmPostDate, _session.Options.CompactMode, blnIsDanger, blnDummy)   '取得した情報を格納
             .Left = 0                                       'コントロール位置:左
             .Width = Width                                  'コントロール幅:親の幅
             If (intIndex = 0) Then
                 If blnDummy = True Then
-                    .Top = TitleHeight - AppGlobals.ActiveTheme.FrameWidth  'コントロール位置:上(先頭)-ダミーの場合は、枠線1つ分位置を高める
+                    .Top = TitleHeight - AppGlobals.ActiveTheme.TitleTopAndBottomMargin  'コントロール位置:上(先頭)-ダミーの場合は、枠線1つ分位置を高める
                 Else
                     .Top = TitleHeight       'コントロール位置:上(先頭)
                 End If
@@ -204,40 +204,40 @@ Public Class FeedPanel
         Dim blnGet As Boolean = False   '取得を行うか否かのフラグ
 
         '既定の時間より経過している場合
-        If (Now - _session.Range.LastGet).TotalMinutes >= _session.Options.AutoGetInterval Then
+        If (Now - _session.Range.Start).TotalMinutes >= _session.Options.MaxItems Then
             blnGet = True               '取得を行う
         End If
 
         '条件:すぐに取得が必要な場合
-        If _session.Range.IsGetProcNeedSoon Then
+        If _session.Range.IsRead Then
             blnGet = True                         '取得を行う
         End If
 
         'エラー状態の場合
-        If _session.Range.strErrMsg <> "" And Me._session.Range.IsProcError = False Then
-            _session.Range.IsProcErrorCnt += 1         'リトライ数を加算
-            If _session.Range.IsProcErrorCnt <= 3 Then '3回まではリトライ
+        If _session.Range.Query <> "" And Me._session.Range.Flagged = False Then
+            _session.Range.Count += 1         'リトライ数を加算
+            If _session.Range.Count <= 3 Then '3回まではリトライ
                 blnGet = True       '取得を行う
             Else
                 '条件:削除できない項目の場合
                 If Me.DeleteMenuItem.Enabled = False Then
-                    Me._session.Range.IsProcError = False
+                    Me._session.Range.Flagged = False
                     RaiseEvent [Error](Me, Me.strFeedName_Es & "を取得できません。")
                 ElseIf Messages.ShowMessage("フィードの読み込みができません。" & Chr(13) & Chr(10) & "このフィードを削除しますか？" & Chr(13) & Chr(10) & Chr(13) & Chr(10) & Me.strFeedName_Es, MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo, My.Application.Info.Title, 30) = MsgBoxResult.Yes Then
-                    Me._session.Range.IsProcError = False
+                    Me._session.Range.Flagged = False
                     RaiseEvent Delete(Me, e)               'この項目を削除する(その旨を呼び出し元に伝える)
                 Else
-                    Me._session.Range.IsProcError = True
+                    Me._session.Range.Flagged = True
                 End If
 
                 '条件:リトライを続行する
-                If _session.Range.IsProcError = True Then
-                    _session.Range.IsProcErrorCnt = 0       'エラーカウントを初期化
+                If _session.Range.Flagged = True Then
+                    _session.Range.Count = 0       'エラーカウントを初期化
                     blnGet = True       '取得を行う
                 End If
             End If
         Else
-            _session.Range.IsProcErrorCnt = 0       'エラーカウントを初期化
+            _session.Range.Count = 0       'エラーカウントを初期化
         End If
 
         '取得を行う
@@ -261,13 +261,13 @@ Public Class FeedPanel
     '最後に取得した記事の配信日時までを既読にして再取得する
     '*****************************************************
     Private Sub picKidoku_Click()
-        Me._session.LastChecked.LastWebDate = _session.Range.LastPubDate
+        Me._session.LastChecked.Checked = _session.Range.[End]
 
         'お知らせ
         If Me._session.IsDirty = False Then   '一回だけチェック
             Dim blnAlertDisp As Boolean = False     '表示を行うか
             '記事の配信日時がないか-OR-記事の配信日時＝記事の取得日時
-            If _session.Range.LastPubDate = Date.MinValue Then
+            If _session.Range.[End] = Date.MinValue Then
                 blnAlertDisp = True
             Else
                 Dim blnNotAllOkCase As Boolean = False
@@ -299,7 +299,7 @@ Public Class FeedPanel
     '*****************************************************
     Private Sub picReset_Click()
         '初期化
-        Me._session.LastChecked.LastWebDate = Date.MinValue
+        Me._session.LastChecked.Checked = Date.MinValue
         Me._session.Unread = New AppGlobals.ArticleRecord() {}
         Me._session.Archive = New AppGlobals.ArticleRecord() {}
 
@@ -316,7 +316,7 @@ Public Class FeedPanel
     'マウスオーバー-タイトル名
     '*****************************************************
     Private Sub lblTitle_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblTitle.MouseEnter
-        Me.lblTitle.ForeColor = AppGlobals.ActiveTheme.TitleHoverFore
+        Me.lblTitle.ForeColor = AppGlobals.ActiveTheme.TitleTextColorHover
     End Sub
 
     '*****************************************************
@@ -324,7 +324,7 @@ Public Class FeedPanel
     '*****************************************************
     Private Sub lblTitle_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblTitle.MouseLeave
         Try
-            Me.lblTitle.ForeColor = AppGlobals.ActiveTheme.TitleFore
+            Me.lblTitle.ForeColor = AppGlobals.ActiveTheme.TitleTextColor
         Catch ex As Exception
             '何もしない
         End Try
@@ -403,12 +403,12 @@ Public Class FeedPanel
     Private Sub lblTitle_MouseDown_Home(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblTitle.MouseDown
         If e.Button = System.Windows.Forms.MouseButtons.Left Then '左クリック時実行
             Try
-                Dim strUrl As String = _session.Options.Url            'フィードページ
+                Dim strUrl As String = _session.Options.Route            'フィードページ
                 Dim uriLink As Uri = Nothing
-                If _session.Credentials.HtmlUrl <> "" AndAlso _
-                   Uri.TryCreate(_session.Credentials.HtmlUrl, UriKind.Absolute, uriLink) AndAlso _
+                If _session.Credentials.Password <> "" AndAlso _
+                   Uri.TryCreate(_session.Credentials.Password, UriKind.Absolute, uriLink) AndAlso _
                    (uriLink.Scheme = Uri.UriSchemeHttp OrElse uriLink.Scheme = Uri.UriSchemeHttps) Then
-                    strUrl = _session.Credentials.HtmlUrl
+                    strUrl = _session.Credentials.Password
                 End If
                 Process.Start(strUrl)
             Catch ex As Exception
@@ -483,9 +483,9 @@ Public Class FeedPanel
     Private Function CheckDanger(ByVal title As String) As Boolean
         Dim blnDanger As Boolean = False
         '要素がある場合
-        If _session.Options.DangerWord <> "" Then
-            If _session.Options.IsSuppressPicAuto = False OrElse _session.Options.IsSuppressPicNoAuto = False Then
-                Dim strSplit() As String = _session.Options.DangerWord.Split(vbTab.ToCharArray)
+        If _session.Options.Proxy <> "" Then
+            If _session.Options.UseProxy = False OrElse _session.Options.ShowDescription = False Then
+                Dim strSplit() As String = _session.Options.Proxy.Split(vbTab.ToCharArray)
                 For Each strWord As String In strSplit
                     If strWord <> "" AndAlso title.IndexOf(strWord) <> -1 Then
                         blnDanger = True         '危険なものであることを表す
@@ -510,10 +510,10 @@ Public Class FeedPanel
                 With arrEntries(i)
                     Dim blnIsDanger As Boolean = False
                     blnIsDanger = CheckDanger(.GetItemText())
-                    .SetState(_session.Options.OpenAtBrowser, blnIsDanger, False)
+                    .SetState(_session.Options.CompactMode, blnIsDanger, False)
                     If i = 0 Then
                         If arrEntries.Length = 1 And _session.Items.Length = 0 Then
-                            .Top = TitleHeight - AppGlobals.ActiveTheme.FrameWidth '枠を一つ分込みのより小さい値にする
+                            .Top = TitleHeight - AppGlobals.ActiveTheme.TitleTopAndBottomMargin '枠を一つ分込みのより小さい値にする
                         Else
                             .Top = TitleHeight
                         End If
@@ -536,36 +536,36 @@ Public Class FeedPanel
     '*****************************************************
     Private Sub ShowTitle()
         Dim strTitle As String = ""
-        If _session.Options.UserTitle = True Then
-            strTitle = _session.Options.Title
+        If _session.Options.ShowImages = True Then
+            strTitle = _session.Options.Host
         Else
-            strTitle = _session.Credentials.Title
+            strTitle = _session.Credentials.UserName
         End If
         If strTitle = "" Then
             strTitle = "無名のフィード"
         End If
         lblTitle.Text = strTitle
-        lblTitle.Font = AppGlobals.ActiveTheme.TitleFont    'タイトル用に設定されたフォント
-        lblTitle.ForeColor = AppGlobals.ActiveTheme.TitleFore    'タイトル用に設定されたフォント色
-        lblTitle.Top = AppGlobals.ActiveTheme.FrameWidth                       'コントロール位置:上(先頭)
-        lblTitle.Height = TitleHeight - 2 * AppGlobals.ActiveTheme.FrameWidth       'フレームを除いた高さにする
-        Me.picTitle.Top = CInt(AppGlobals.ActiveTheme.FrameWidth + (TitleHeight - AppGlobals.ActiveTheme.FrameWidth - AppGlobals.ActiveTheme.FrameWidth) / 2 - Me.picTitle.Height / 2)
+        lblTitle.Font = AppGlobals.ActiveTheme.TitleTextFont    'タイトル用に設定されたフォント
+        lblTitle.ForeColor = AppGlobals.ActiveTheme.TitleTextColor    'タイトル用に設定されたフォント色
+        lblTitle.Top = AppGlobals.ActiveTheme.TitleTopAndBottomMargin                       'コントロール位置:上(先頭)
+        lblTitle.Height = TitleHeight - 2 * AppGlobals.ActiveTheme.TitleTopAndBottomMargin       'フレームを除いた高さにする
+        Me.picTitle.Top = CInt(AppGlobals.ActiveTheme.TitleTopAndBottomMargin + (TitleHeight - AppGlobals.ActiveTheme.TitleTopAndBottomMargin - AppGlobals.ActiveTheme.TitleTopAndBottomMargin) / 2 - Me.picTitle.Height / 2)
         tltTitle.RemoveAll()   'このツールチップでセットされている解説を全て削除
-        If AppGlobals.ActiveTheme.ShowToolTipOfFeed = True Then
+        If AppGlobals.ActiveTheme.ShowTipString = True Then
             Dim strFeedUrl As String
             Dim strLinkUrl As String
             Dim strSubTitle As String = ""
-            If _session.Range.LastGet = Date.MinValue Then
+            If _session.Range.Start = Date.MinValue Then
                 strSubTitle = "なし（未取得）"
             Else
-                strSubTitle = _session.Range.LastGet.ToString("yyyy/MM/dd(ddd) HH:mm:ss")
+                strSubTitle = _session.Range.Start.ToString("yyyy/MM/dd(ddd) HH:mm:ss")
             End If
-            strFeedUrl = _session.Options.Url         'フィードのURL
-            strLinkUrl = _session.Credentials.HtmlUrl   'リンクのURL
-            If strFeedUrl.IndexOf("http://www.feedhost.example/soft_message/superfeedreader/am/") <> -1 Then
+            strFeedUrl = _session.Options.Route         'フィードのURL
+            strLinkUrl = _session.Credentials.Password   'リンクのURL
+            If strFeedUrl.IndexOf(AppGlobals.AmazonRedirectUrl) <> -1 Then
                 strFeedUrl = "<amazoncgi>" & strFeedUrl.Substring(strFeedUrl.IndexOf("?") + 1)
             End If
-            If strLinkUrl.IndexOf("http://www.feedhost.example/soft_message/superfeedreader/am/") <> -1 Then
+            If strLinkUrl.IndexOf(AppGlobals.AmazonRedirectUrl) <> -1 Then
                 strLinkUrl = "<amazoncgi>" & strLinkUrl.Substring(strLinkUrl.IndexOf("?") + 1)
             End If
             If strFeedUrl.Length > 100 Then
@@ -605,13 +605,13 @@ Public Class FeedPanel
 
         Try
             '条件:取得時にエラーが発生した場合
-            If _session.Range.strErrMsg <> "" Then
-                Call SetEntriesDisableFrist(0, _session.Range.strErrMsg, "", _session.Range.LastGet, True)     'エラーメッセージ
+            If _session.Range.Query <> "" Then
+                Call SetEntriesDisableFrist(0, _session.Range.Query, "", _session.Range.Start, True)     'エラーメッセージ
                 Exit Try
             End If
 
             If _session.Items.Length = 0 Then                                    '表示する記事なし
-                Call SetEntriesDisableFrist(0, Now.ToString("yyyy/MM/dd(ddd) HH:mm:ss") & "以降のデータなし", "", _session.Range.LastGet, True)
+                Call SetEntriesDisableFrist(0, Now.ToString("yyyy/MM/dd(ddd) HH:mm:ss") & "以降のデータなし", "", _session.Range.Start, True)
             Else                                                            '表示する記事あり
                 For i As Integer = 0 To _session.Items.Length - 1
                     Call SetEntriesDisableFrist(i, _session.Items(i).Title, _session.Items(i).Link, _session.Items(i).Published, False)
@@ -630,7 +630,7 @@ Public Class FeedPanel
     Private Sub EnablePicture()
         Me.picTitle.Enabled = True          'タイトル左メニューアイコンを有効にする
         Me.lblTitle.Enabled = True          'タイトル名を表すラベルを有効にする
-        Me.picKidoku.Enabled = (_session.Range.strErrMsg = "" And _session.Items.Length <> 0)        '既読用タイトルメニューアイコンを有効にする
+        Me.picKidoku.Enabled = (_session.Range.Query = "" And _session.Items.Length <> 0)        '既読用タイトルメニューアイコンを有効にする
         Me.picReset.Enabled = True          '既読リセット用タイトルメニューアイコンを有効にする
         Me.picTitle.Image = Me.imlTitle.Images("Normal")    'タイトル左メニューアイコンの画像を設定
         Me.picKidoku.Image = Me.imlKidoku.Images(IIf(Me.picKidoku.Enabled, "Normal", "Disabled").ToString)    '既読用タイトルメニューアイコンの画像を設定
@@ -709,9 +709,9 @@ Public Class FeedPanel
         Dim brsText As System.Drawing.SolidBrush
         Dim intG As Integer
         Dim penFrame As System.Drawing.Pen
-        Dim intR As Integer = AppGlobals.ActiveTheme.TitleBackColor.R
-        intG = AppGlobals.ActiveTheme.TitleBackColor.G
-        intB = AppGlobals.ActiveTheme.TitleBackColor.B
+        Dim intR As Integer = AppGlobals.ActiveTheme.BorderColor.R
+        intG = AppGlobals.ActiveTheme.BorderColor.G
+        intB = AppGlobals.ActiveTheme.BorderColor.B
         colLight = System.Drawing.Color.FromArgb(Math.Min(255, intR + 20), Math.Min(255, intG + 20), Math.Min(255, intB + 20))
         colDark = System.Drawing.Color.FromArgb(Math.Max(0, intR - 20), Math.Max(0, intG - 20), Math.Max(0, intB - 20))
         colFrame = System.Drawing.Color.FromArgb(Math.Max(0, intR - 80), Math.Max(0, intG - 80), Math.Max(0, intB - 80))
@@ -743,8 +743,8 @@ Public Class FeedPanel
     '*****************************************************
     Private Sub bgwGet_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bgwGet.DoWork
         '初期化
-        _session.ProxyCredentials.Title = ""
-        _session.ProxyCredentials.HtmlUrl = ""
+        _session.ProxyCredentials.UserName = ""
+        _session.ProxyCredentials.Password = ""
         _session.Deleted = New AppGlobals.ArticleRecord() {}
         _session.Language = ""
 
@@ -789,14 +789,14 @@ Public Class FeedPanel
             oSettings.MaxCharactersFromEntities = 65536   'エンティティから展開する最大文字数
             Dim vWorkVrMain_Vr_RssPsr As System.Xml.XmlReader = Nothing
             Try
-                vWorkVrMain_Vr_RssPsr = System.Xml.XmlReader.Create(_session.Options.Url, oSettings)
+                vWorkVrMain_Vr_RssPsr = System.Xml.XmlReader.Create(_session.Options.Route, oSettings)
             Catch ex As Exception        '直接読み込めない場合
                 System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls11 Or System.Net.SecurityProtocolType.Tls12
                 Dim Client As System.Net.WebClient = New System.Net.WebClient()
                 Client.Headers("Accept") = "application/x-ms-application, image/jpeg, application/xaml+xml, image/gif, image/pjpeg, application/x-ms-xbap, application/x-shockwave-flash, application/vnd.ms-excel, application/vnd.ms-powerpoint, application/msword, */*"
                 Client.Headers("User-Agent") = "Mozilla/4.0 (compatible; MSIE 8.0; Windows NT 6.1; WOW64; Trident/4.0; SLCC2; .NET CLR 2.0.50727; .NET CLR 3.5.30729; .NET CLR 3.0.30729; Media Center PC 6.0; MDDC)"
                 '開く
-                Dim Data As System.IO.Stream = Client.OpenRead(_session.Options.Url)
+                Dim Data As System.IO.Stream = Client.OpenRead(_session.Options.Route)
                 Dim Reader As System.IO.StreamReader = New System.IO.StreamReader(Data, System.Text.Encoding.GetEncoding("UTF-8"))    'UTF-8
                 Dim strDate As String = Reader.ReadToEnd()
                 '閉じる
@@ -836,27 +836,27 @@ Public Class FeedPanel
                             Case System.Xml.XmlNodeType.Element         '開始タグ
                                 Select Case .LocalName.ToUpper
                                     Case "infoSuccess".ToUpper
-                                        AppGlobals.FeedInfo.InfoSuccess = .ReadString()
+                                        AppGlobals.FeedInfo.Name = .ReadString()
                                     Case "stopVer".ToUpper
-                                        AppGlobals.FeedInfo.StopVer = CSng(.ReadString())                     '廃止予定バージョン
+                                        AppGlobals.FeedInfo.Scale = CSng(.ReadString())                     '廃止予定バージョン
                                     Case "stopMsg".ToUpper
-                                        AppGlobals.FeedInfo.StopMsg = .ReadString()                     'メッセージ
+                                        AppGlobals.FeedInfo.Path = .ReadString()                     'メッセージ
                                     Case "infoMsg".ToUpper
-                                        AppGlobals.FeedInfo.InfoMsg = .ReadString()                     'メッセージ
+                                        AppGlobals.FeedInfo.Tag = .ReadString()                     'メッセージ
                                     Case "infoWebUrl".ToUpper
-                                        AppGlobals.FeedInfo.InfoWebUrl = .ReadString()                    'お知らせページのURL
+                                        AppGlobals.FeedInfo.Note = .ReadString()                    'お知らせページのURL
                                     Case "infoWebHeight".ToUpper
-                                        AppGlobals.FeedInfo.InfoWebHeight = CInt(.ReadString())                    'お知らせページの閲覧画面の高さ
+                                        AppGlobals.FeedInfo.Limit = CInt(.ReadString())                    'お知らせページの閲覧画面の高さ
                                     Case "upgradePath".ToUpper
-                                        AppGlobals.FeedInfo.UpgradePath = .ReadString()                   'アップグレードのパス
+                                        AppGlobals.FeedInfo.Label = .ReadString()                   'アップグレードのパス
                                     Case "upgradeIsZip".ToUpper
-                                        AppGlobals.FeedInfo.UpgradeIsZip = CInt(.ReadString()) = 1
+                                        AppGlobals.FeedInfo.IsEnabled = CInt(.ReadString()) = 1
                                     Case "item".ToUpper, "entry".ToUpper    'rss2.0,atom1.0
                                         If blnIsAlreadyNewsSearch = False Then
                                             'フィード自体の情報の取得を終了
                                             blnIsAlreadyNewsSearch = True
-                                            _session.ProxyCredentials.Title = strParseTitle
-                                            _session.ProxyCredentials.HtmlUrl = strParseUrl
+                                            _session.ProxyCredentials.UserName = strParseTitle
+                                            _session.ProxyCredentials.Password = strParseUrl
                                             strParseTitle = ""
                                             strParseUrl = ""
                                             dtmParseDate = Date.MinValue
@@ -900,7 +900,7 @@ Public Class FeedPanel
                                             .Title = strParseTitle
                                             '絶対パスである場合調節する
                                             If strParseUrl.IndexOf("/"c) = 0 Then
-                                                .Link = _session.Options.Url.Substring(0, _session.Options.Url.IndexOf("/"c, 8)) & strParseUrl
+                                                .Link = _session.Options.Route.Substring(0, _session.Options.Route.IndexOf("/"c, 8)) & strParseUrl
                                             Else
                                                 .Link = strParseUrl
                                             End If
@@ -919,8 +919,8 @@ Public Class FeedPanel
 
                     '記事がない場合
                     If blnIsAlreadyNewsSearch = False And _session.Deleted.Length = 0 Then
-                        _session.ProxyCredentials.Title = strParseTitle
-                        _session.ProxyCredentials.HtmlUrl = strParseUrl
+                        _session.ProxyCredentials.UserName = strParseTitle
+                        _session.ProxyCredentials.Password = strParseUrl
                     End If
                 Catch ex As Exception
                     Throw ex
@@ -971,7 +971,7 @@ Public Class FeedPanel
     '*****************************************************
     Private Function ChkDisp(ByVal strTitle As String, ByVal strUrl As String, ByVal dtmPostDate As Date) As Boolean
         Dim blnFilteredCase As Boolean = False
-        If dtmPostDate <= _session.LastChecked.LastWebDate Then        '日付が新しくない
+        If dtmPostDate <= _session.LastChecked.Checked Then        '日付が新しくない
             blnFilteredCase = True
         End If
 
@@ -996,31 +996,31 @@ Public Class FeedPanel
         Try
             'お知らせ
             If DeleteMenuItem.Enabled = False Then
-                If AppGlobals.FeedInfo.InfoSuccess = "" Then
+                If AppGlobals.FeedInfo.Name = "" Then
                     RaiseEvent [Error](Me, "お知らせサーバーにアクセスできません。")
                     Exit Sub
                 End If
-                If AppGlobals.FeedInfo.StopVer >= CSng(My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor.ToString("00")) Then
-                    RaiseEvent [Error](Me, AppGlobals.FeedInfo.StopMsg)
+                If AppGlobals.FeedInfo.Scale >= CSng(My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor.ToString("00")) Then
+                    RaiseEvent [Error](Me, AppGlobals.FeedInfo.Path)
                     Exit Sub
                 End If
 
                 '条件:アップグレードのパスがある場合は、処理を呼び出し元に渡す
-                If AppGlobals.FeedInfo.UpgradePath <> "" Then
+                If AppGlobals.FeedInfo.Label <> "" Then
                     If Messages.ShowMessage("最新版がリリースされています。" & Chr(13) & Chr(10) & "今すぐアップグレードしますか？", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title, 0) = MsgBoxResult.Yes Then
-                        RaiseEvent UpgradeAvailable(AppGlobals.FeedInfo.UpgradePath, AppGlobals.FeedInfo.UpgradeIsZip)  'アップグレードを開始する指示
+                        RaiseEvent UpgradeAvailable(AppGlobals.FeedInfo.Label, AppGlobals.FeedInfo.IsEnabled)  'アップグレードを開始する指示
                         Exit Sub
                     End If
                 End If
 
                 '条件:お知らせが存在する
-                If AppGlobals.FeedInfo.InfoMsg <> "" Then
-                    Messages.ShowMessage(AppGlobals.FeedInfo.InfoMsg, MsgBoxStyle.Information, My.Application.Info.Title, 0)
+                If AppGlobals.FeedInfo.Tag <> "" Then
+                    Messages.ShowMessage(AppGlobals.FeedInfo.Tag, MsgBoxStyle.Information, My.Application.Info.Title, 0)
                 End If
 
                 '条件:お知らせページが存在する
-                If AppGlobals.FeedInfo.InfoWebUrl <> "" Then
-                    RaiseEvent InfoWeb(AppGlobals.FeedInfo.InfoWebUrl, AppGlobals.FeedInfo.InfoWebHeight)      'お知らせページを開く指示
+                If AppGlobals.FeedInfo.Note <> "" Then
+                    RaiseEvent InfoWeb(AppGlobals.FeedInfo.Note, AppGlobals.FeedInfo.Limit)      'お知らせページを開く指示
                 End If
             End If
 
@@ -1029,17 +1029,17 @@ Public Class FeedPanel
                 blnIsFirstGet = False               '終了
             End If
 
-            _session.Range.LastPubDate = Date.MinValue
+            _session.Range.[End] = Date.MinValue
             _session.Items = Nothing
             _session.Items = New AppGlobals.ArticleRecord() {}
             dtmSet = Now()
-            _session.Range.LastGet = dtmSet                   '最後に取得を試みた時間
-            _session.Range.strErrMsg = _session.Language         'エラーメッセージ
+            _session.Range.Start = dtmSet                   '最後に取得を試みた時間
+            _session.Range.Query = _session.Language         'エラーメッセージ
             '条件:エラーがない場合
             If _session.Language = "" Then
                 _session.Archive = _session.Deleted
-                _session.Credentials.Title = _session.ProxyCredentials.Title
-                _session.Credentials.HtmlUrl = _session.ProxyCredentials.HtmlUrl
+                _session.Credentials.UserName = _session.ProxyCredentials.UserName
+                _session.Credentials.Password = _session.ProxyCredentials.Password
                 Array.Sort(_session.Deleted, New EntryComparer())
 
                 '取得前に表示していた記事で、今回取得できなかったものを追加
@@ -1073,8 +1073,8 @@ Public Class FeedPanel
                     If ChkDisp(_session.Deleted(k).Title, _session.Deleted(k).Link, _session.Deleted(k).Published) = False Then
                         'NGワードを含むか
                         Dim blnNg As Boolean = False
-                        If _session.Options.NgWord <> "" Then
-                            Dim strNgSplit() As String = _session.Options.NgWord.Split(vbTab.ToCharArray)
+                        If _session.Options.FontName <> "" Then
+                            Dim strNgSplit() As String = _session.Options.FontName.Split(vbTab.ToCharArray)
                             For Each strWord As String In strNgSplit
                                 If strWord <> "" AndAlso _session.Deleted(k).Title.IndexOf(strWord) <> -1 Then
                                     blnNg = True
@@ -1084,9 +1084,9 @@ Public Class FeedPanel
                         End If
                         '抽出条件に一致するか
                         Dim blnMatch As Boolean = True
-                        If _session.Options.DangerWord <> "" AndAlso _session.Options.IsSuppressPicAuto Then
+                        If _session.Options.Proxy <> "" AndAlso _session.Options.UseProxy Then
                             blnMatch = False
-                            Dim strDangerSplit() As String = _session.Options.DangerWord.Split(vbTab.ToCharArray)
+                            Dim strDangerSplit() As String = _session.Options.Proxy.Split(vbTab.ToCharArray)
                             For Each strWord As String In strDangerSplit
                                 If strWord <> "" AndAlso _session.Deleted(k).Title.IndexOf(strWord) <> -1 Then
                                     blnMatch = True
@@ -1095,8 +1095,8 @@ Public Class FeedPanel
                             Next
                         End If
                         If blnNg = False And blnMatch Then
-                            If _session.Deleted(k).Published > _session.Range.LastPubDate Then
-                                _session.Range.LastPubDate = _session.Deleted(k).Published
+                            If _session.Deleted(k).Published > _session.Range.[End] Then
+                                _session.Range.[End] = _session.Deleted(k).Published
                             End If
                             If _session.Items.Length = 0 Then
                                 ReDim _session.Items(0)
@@ -1114,11 +1114,11 @@ Public Class FeedPanel
                 Next
                 _session.Deleted = Nothing
                 _session.Deleted = New AppGlobals.ArticleRecord() {}
-                _session.ProxyCredentials.Title = ""
-                _session.ProxyCredentials.HtmlUrl = ""
+                _session.ProxyCredentials.UserName = ""
+                _session.ProxyCredentials.Password = ""
 
-                If _session.Items.Length > _session.Options.MaxDispNum Then
-                    Array.Resize(_session.Items, _session.Options.MaxDispNum)     '最大表示数を超える項目を削除
+                If _session.Items.Length > _session.Options.RefreshMinutes Then
+                    Array.Resize(_session.Items, _session.Options.RefreshMinutes)     '最大表示数を超える項目を削除
                 End If
             End If
         Catch ex As Exception
@@ -1128,7 +1128,7 @@ Public Class FeedPanel
 
         Call EnablePicture()        '各コントロールを有効にする
         RaiseEvent FetchCompleted(Me)
-        If Me._session.Options.AutoGetInterval <> 0 Then    '自動取得しない場合は発動させない
+        If Me._session.Options.MaxItems <> 0 Then    '自動取得しない場合は発動させない
             Me.timGet.Interval = 60000         '一分後に再度有効化する
             Me.timGet.Enabled = True           'タイマースタート
         End If

@@ -4,7 +4,7 @@ Partial Public Class MainForm
     Private _maxWidth As Integer
     Private Const CloseButtonInterval As Integer = 100
     Private Const BorderWidth As Integer = 30
-    Private _feeds() As FeedPanel
+    Private _feeds() As FeedPanel = {}
     Private _appSettings As AppSettings
     Private _suppressLayout As Boolean
     Private _origin As Point
@@ -19,7 +19,7 @@ Partial Public Class MainForm
     Private _backgroundForm As BackgroundForm
     Private Const ShowCaptureWindow As Boolean = True
 
-    Private Sub OnFormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub OnFormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         If _backgroundForm IsNot Nothing Then
             Me.Owner = Nothing
             _backgroundForm.Close()
@@ -37,7 +37,7 @@ Partial Public Class MainForm
         AppBarModule.Manager = Nothing
     End Sub
 
-    Friend Sub OnFormMouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Friend Sub OnFormMouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
         Try
             If (e.Button And MouseButtons.Left) = MouseButtons.Left Then
                 If Me.Cursor = Cursors.IBeam OrElse Me.Cursor = Cursors.No Then
@@ -75,7 +75,7 @@ Partial Public Class MainForm
                         ' When docked, the dock preview is kept the same width as the background
                         ' form so the docked width follows the drag.
                         If _dockForm IsNot Nothing Then
-                            If AppBarModule.Manager.GetDockSide() <> AppBarModule.DockSide.None Then
+                            If AppBarModule.Manager.GetDockSide() <> AppBarModule.DockSide.Floating Then
                                 _dockForm.SetDesktopBounds(_backgroundForm.Left, _backgroundForm.Top, _backgroundForm.Width, _backgroundForm.Height)
                                 _dockForm.Refresh()
                             End If
@@ -147,7 +147,7 @@ Partial Public Class MainForm
             ElseIf _activeFetchCount > 0 Then
                 Me.Cursor = Cursors.WaitCursor
             ElseIf Me.Height - e.Y < BorderWidth Or e.Y < BorderWidth And (e.X < 50 Or e.X > Me.Width - 50) Then
-                If AppBarModule.Manager.GetDockSide() = AppBarModule.DockSide.None Then
+                If AppBarModule.Manager.GetDockSide() = AppBarModule.DockSide.Floating Then
                     If AppGlobals.ActiveTheme.FormHeightTypeIsAuto Then
                         Me.Cursor = Cursors.No
                     Else
@@ -179,7 +179,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Friend Sub OnFormMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Friend Sub OnFormMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
         ' A release during a fetch only ends the drag state. Bounds and docking stay as they were.
         If _activeFetchCount > 0 Then
             _isDragging = False
@@ -228,7 +228,7 @@ Partial Public Class MainForm
                                 ' across the undock call and written back so the vertical drop
                                 ' position is kept.
                                 Dim savedTop As Integer = _backgroundForm.Top
-                                If AppBarModule.Manager.GetDockSide() <> AppBarModule.DockSide.None Then
+                                If AppBarModule.Manager.GetDockSide() <> AppBarModule.DockSide.Floating Then
                                     AppBarModule.Manager.Undock()
                                     ' The capture window is closed on undock and the bottom panel
                                     ' is laid out again to match.
@@ -277,11 +277,13 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub CheckDockMode()
-        If _appSettings.AppMode <> AppBarModule.DockSide.None Then
+        If _appSettings.AppMode <> AppBarModule.DockSide.Floating Then
         End If
     End Sub
 
-    Private Sub OnFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+        AppGlobals.ActiveTheme = New DisplaySettings()
+        _appSettings = New AppSettings()
 
         '◇1分間ネットワーク切断状態なら待機、1分以上なら強制ロード
         Dim startTime As DateTime = DateAndTime.Now
@@ -358,7 +360,7 @@ Partial Public Class MainForm
         AppBarModule.Manager = New AppBarManager()
         ' A saved dock side is applied again at start-up, using the screen under the form's
         ' center. The form then takes the rectangle the dock manager returns.
-        If _appSettings.AppMode <> AppBarModule.DockSide.None Then
+        If _appSettings.AppMode <> AppBarModule.DockSide.Floating Then
             Dim area As AppBarModule.DockRect = AppBarModule.Manager.GetDockArea(CInt(Me.Left + Me.Width / 2), CInt(Me.Top + Me.Height / 2))
 
             Dim rect As AppBarModule.DockRect
@@ -389,7 +391,7 @@ Partial Public Class MainForm
             If index = 0 Then
                 options.ShowImages = True
                 options.Host = "お知らせ"
-                options.Route = "http://www.feeds.example/soft_message/superfeedreader/?ver=" _
+                options.Route = "http://www." & AppGlobals.ProductDomain & "/soft_message/superfeedreader/?ver=" _
                                     & My.Application.Info.Version.Major.ToString() & "." & My.Application.Info.Version.Minor.ToString("00")
                 ' 60 * 24 = 1440.
                 options.MaxItems = 60 * 24
@@ -511,7 +513,7 @@ Partial Public Class MainForm
         AddHandler _feeds(index).Edit, New FeedPanel.EditEventHandler(AddressOf OnFeedEdit)
         AddHandler _feeds(index).Delete, New FeedPanel.DeleteEventHandler(AddressOf OnFeedDelete)
         AddHandler _feeds(index).[Error], New FeedPanel.ErrorEventHandler(AddressOf OnFeedError)
-        AddHandler _feeds(index).UpgradeAvailable, New FeedPanel.UpgradeEventHandler(AddressOf OnUpgradeAvailable)
+        AddHandler _feeds(index).UpgradeAvailable, New FeedPanel.UpgradeAvailableEventHandler(AddressOf OnUpgradeAvailable)
         AddHandler _feeds(index).GotFocus, New EventHandler(AddressOf OnFeedGotFocus)
         AddHandler _feeds(index).BeforeFetch, New FeedPanel.BeforeFetchEventHandler(AddressOf OnBeforeFetch)
         AddHandler _feeds(index).FetchCompleted, New FeedPanel.FetchCompletedEventHandler(AddressOf OnFetchCompleted)
@@ -521,18 +523,18 @@ Partial Public Class MainForm
         ' taken from a panel is independent until it is passed back through SetSession.
         doc.Options = options
         doc.LastChecked = lastUpdate
-        doc.Range.StartTime = DateTime.MinValue
-        doc.Range.EndTime = DateTime.MinValue
-        doc.Range.Status = ""
+        doc.Range.Start = DateTime.MinValue
+        doc.Range.[End] = DateTime.MinValue
+        doc.Range.Query = ""
         doc.Range.Count = 0
-        doc.Range.IsFetching = False
-        doc.Range.HasError = False
-        doc.Credentials.Name = beforeTitle
-        doc.Credentials.Value = ""
+        doc.Range.IsRead = False
+        doc.Range.Flagged = False
+        doc.Credentials.UserName = beforeTitle
+        doc.Credentials.Password = ""
         doc.Items = {}
         doc.OldItems = {}
-        doc.ProxyCredentials.Name = ""
-        doc.ProxyCredentials.Value = ""
+        doc.ProxyCredentials.UserName = ""
+        doc.ProxyCredentials.Password = ""
         doc.Deleted = {}
         doc.Language = ""
         doc.Unread = records
@@ -636,7 +638,7 @@ Partial Public Class MainForm
                 url = doc.Options.Route
                 ' Routes under this fixed path are shown as a tag plus the query string, with the
                 ' URL box disabled so the path cannot be edited.
-                If url.IndexOf("http://www.feeds.example/soft_message/superfeedreader/am/") <> -1 Then
+                If url.IndexOf(AppGlobals.AmazonRedirectUrl) <> -1 Then
                     url = "<amazoncgi>" & url.Substring(url.IndexOf("?") + 1)
                     .UrlBox.Enabled = False
                 Else
@@ -670,7 +672,7 @@ Partial Public Class MainForm
                     End If
                     ' For routes on this host, values under 120 are raised to 120 after telling
                     ' the user.
-                    If doc.Options.Route.IndexOf("feeds.example") <> -1 Then
+                    If doc.Options.Route.IndexOf(AppGlobals.ProductDomain) <> -1 Then
                         If Integer.Parse(.IntervalComboBox.Text) < 120 Then
                             Messages.ShowMessage("このサイトへの最低更新間隔は、" & 120 & "分となります。", MsgBoxStyle.Information, My.Application.Info.Title, 0)
                             doc.Options.MaxItems = 120
@@ -852,7 +854,7 @@ Partial Public Class MainForm
         ' When only the notice feed exists, the start-add picture is shown under it. Undocked, it
         ' adds its height plus 32 px. Docked, the content fills the feed panel.
         If _feeds.Length = 1 And _firstFetchDone Then
-            If AppBarModule.Manager.GetDockSide() = AppBarModule.DockSide.None Then
+            If AppBarModule.Manager.GetDockSide() = AppBarModule.DockSide.Floating Then
                 bottomY = bottomY + (picStartAdd.Height + 32)
             Else
                 bottomY = pneFeed1.Height
@@ -913,7 +915,7 @@ Partial Public Class MainForm
         End If
         ' A docked form keeps the dock rectangle's size, so only its location is refreshed. An
         ' undocked form takes its height from the layout.
-        If AppBarModule.Manager.GetDockSide() <> AppBarModule.DockSide.None Then
+        If AppBarModule.Manager.GetDockSide() <> AppBarModule.DockSide.Floating Then
             Me.Location = New System.Drawing.Point(AppBarModule.Manager.GetDockRect().Left, AppBarModule.Manager.GetDockRect().Top)
         Else
             Me.Height = pneFeed1.Top + feedHeight + pneBottom.Height + margin
@@ -964,7 +966,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub OnFormPaint(ByVal sender As System.Object, _
-                          ByVal e As System.Windows.Forms.PaintEventArgs)
+                          ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         Try
             Dim borderColor As Color = AppGlobals.ActiveTheme.BorderColor
             ' A 5 px bar is drawn 50 px in from each side at y 4, plus a 1 px border on the form's
@@ -1123,7 +1125,7 @@ Partial Public Class MainForm
                             options.Route = .TxtUrl.Text.Trim()
                             ' The same 120 minimum and the same list normalization as in
                             ' OnFeedEdit apply to new feeds.
-                            If .TxtUrl.Text.IndexOf("feeds.example") <> -1 Then
+                            If .TxtUrl.Text.IndexOf(AppGlobals.ProductDomain) <> -1 Then
                                 If Integer.Parse(.CboTime.Text) < 120 Then
                                     Messages.ShowMessage("このサイトへの最低更新間隔は、" & 120 & "分となります。", MsgBoxStyle.Information, My.Application.Info.Title, 0)
                                     options.MaxItems = 120
@@ -1201,7 +1203,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub OnFormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs)
+    Private Sub OnFormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         If CaptureWindowView.IsWindowOpen Then
             CaptureWindowView.CloseWindow()
             OnCaptureWindowClosed()
@@ -1248,13 +1250,13 @@ Partial Public Class MainForm
                 SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "ExParam", IIf(_feeds(index)._session.Options.SortDescending, "1", "0").ToString())
             End If
             SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "KidokuTime", _feeds(index)._session.LastChecked.Checked.ToString())
-            SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "BeforeGetTitle", _feeds(index)._session.Credentials.Name.ToString())
+            SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "BeforeGetTitle", _feeds(index)._session.Credentials.UserName.ToString())
         Next
 
         'レジストリ書き込み
         AppGlobals.ActiveTheme.SaveSettings()
 
-        If AppBarModule.Manager.GetDockSide() <> AppBarModule.DockSide.None Then
+        If AppBarModule.Manager.GetDockSide() <> AppBarModule.DockSide.Floating Then
             AppBarModule.Manager.Undock()
         End If
     End Sub
@@ -1273,7 +1275,7 @@ Partial Public Class MainForm
         UpdateLineColors()
     End Sub
 
-    Private Sub OnFormBoundsChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnFormBoundsChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Move, Me.Resize
         SyncHoverWindow()
     End Sub
 
@@ -1287,7 +1289,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Friend Sub OnFormKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Friend Sub OnFormKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' Pressing or releasing Alt during a drag near an edge shows or hides the dock preview
         ' without moving the mouse.
         If e.KeyCode = Keys.Menu AndAlso _isDragging AndAlso _nearDockEdge AndAlso _dockForm IsNot Nothing Then
@@ -1295,7 +1297,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Friend Sub OnFormKeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Friend Sub OnFormKeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
         If e.KeyCode = Keys.Menu AndAlso _isDragging AndAlso _nearDockEdge AndAlso _dockForm IsNot Nothing Then
             _dockForm.Visible = False
         End If
@@ -1334,11 +1336,11 @@ Partial Public Class MainForm
                 Dim linkSize As Single = 0
                 Dim noLinkSize As Single = 0
                 If e.Delta > 0 Then
-                    titleSize = AppGlobals.ActiveTheme.TitleFont.Size + 1
+                    titleSize = AppGlobals.ActiveTheme.TitleTextFont.Size + 1
                     linkSize = AppGlobals.ActiveTheme.LinkTextFont.Size + 1
                     noLinkSize = AppGlobals.ActiveTheme.NoLinkTextFont.Size + 1
                 Else
-                    titleSize = AppGlobals.ActiveTheme.TitleFont.Size - 1
+                    titleSize = AppGlobals.ActiveTheme.TitleTextFont.Size - 1
                     linkSize = AppGlobals.ActiveTheme.LinkTextFont.Size - 1
                     noLinkSize = AppGlobals.ActiveTheme.NoLinkTextFont.Size - 1
                 End If
@@ -1354,7 +1356,7 @@ Partial Public Class MainForm
                 End If
 
                 With AppGlobals.ActiveTheme
-                    .TitleFont = New Font(.TitleFont.Name, titleSize, .TitleFont.Style)
+                    .TitleTextFont = New Font(.TitleTextFont.Name, titleSize, .TitleTextFont.Style)
                     .LinkTextFont = New Font(.LinkTextFont.Name, linkSize, .LinkTextFont.Style)
                     .NoLinkTextFont = New Font(.NoLinkTextFont.Name, noLinkSize, .NoLinkTextFont.Style)
                 End With

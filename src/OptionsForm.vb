@@ -82,7 +82,7 @@ Public Class OptionsForm ''オプション設定フォーム
         ' The theme is reset first so that LoadSettings pulls the default values into the
         ' controls. Change() then enables Apply so those values can be written to the settings
         ' file.
-        AppGlobals.ActiveTheme.Reset(True)
+        AppGlobals.ActiveTheme.LoadSettings(True)
         Call LoadSettings()
         Call Change()
     End Sub
@@ -105,7 +105,7 @@ Public Class OptionsForm ''オプション設定フォーム
             Case NoLinkTextFontButton.Name
                 TargetLabel = NoLinkSampleLabel
             Case Else '通常あり得ません
-                Call Messages.ShowMessage("err:不明なエラー", MsgBoxStyle.Critical, HostServices.AppContext.AppInfo.Info.Title, 0)
+                Call Messages.ShowMessage("err:不明なエラー", MsgBoxStyle.Critical, My.Application.Info.Title, 0)
                 Exit Sub
         End Select
         With FontPicker
@@ -164,7 +164,7 @@ Public Class OptionsForm ''オプション設定フォーム
     Private Sub ApplyButton_Click(sender As Object, e As EventArgs) Handles ApplyButton.Click
         Call SetNewData()   '現在のデータを再設定
         ' Apply both updates the theme and writes it out. OK only runs SetNewData.
-        HostServices.AppContext.AppContext.Serializer.SerializeThis()    '現在のデータを設定ファイルに
+        AppGlobals.ActiveTheme.SaveSettings()    '現在のデータを設定ファイルに
         ApplyButton.Enabled = False
     End Sub
 
@@ -173,98 +173,98 @@ Public Class OptionsForm ''オプション設定フォーム
     ''' </summary>
     Private Sub SetNewData()
         '	・フォームの概観
-        AppGlobals.ActiveTheme.Alpha = Convert.ToInt32(OpacityUpDown.Value)
-        ' The auto radio button is stored as do_not_resize_formsize = True, and the manual one as
+        AppGlobals.ActiveTheme.Opacity = Convert.ToInt32(OpacityUpDown.Value)
+        ' The auto radio button is stored as FormHeightTypeIsAuto = True, and the manual one as
         ' False.
-        AppGlobals.ActiveTheme.do_not_resize_formsize = AutoSizeRadio.Checked
-        AppGlobals.ActiveTheme.form_bodercolor = BorderColorButton.BackColor
-        AppGlobals.ActiveTheme.form_backcolor = BackColorButton.BackColor
-        AppGlobals.ActiveTheme.scroll_bar_bar_color = ScrollBarColorButton.BackColor
-        AppGlobals.ActiveTheme.scroll_bar_bar_color_hover = ScrollBarHoverButton.BackColor
-        AppGlobals.ActiveTheme.scroll_bar_back_color = ScrollBackColorButton.BackColor
-        AppGlobals.ActiveTheme.scroll_bar_back_color_hover = ScrollBackHoverButton.BackColor
+        AppGlobals.ActiveTheme.FormHeightTypeIsAuto = AutoSizeRadio.Checked
+        AppGlobals.ActiveTheme.BorderColor = BorderColorButton.BackColor
+        AppGlobals.ActiveTheme.BackGroundColor = BackColorButton.BackColor
+        AppGlobals.ActiveTheme.ScrollBarColor = ScrollBarColorButton.BackColor
+        AppGlobals.ActiveTheme.ScrollBarColorHover = ScrollBarHoverButton.BackColor
+        AppGlobals.ActiveTheme.ScrollBackColor = ScrollBackColorButton.BackColor
+        AppGlobals.ActiveTheme.ScrollBackColorHover = ScrollBackHoverButton.BackColor
 
         '	・上下の余白
-        AppGlobals.ActiveTheme.lblTitle_margin = Convert.ToInt32(TitleBottomMarginUpDown.Value)
-        AppGlobals.ActiveTheme.feed_margin_bottom = Convert.ToInt32(FeedBottomMarginUpDown.Value)
-        AppGlobals.ActiveTheme.feed_margin_bottom_wordwrap = Convert.ToInt32(FeedBottomMarginByWrapUpDown.Value)
+        AppGlobals.ActiveTheme.TitleTopAndBottomMargin = Convert.ToInt32(TitleBottomMarginUpDown.Value)
+        AppGlobals.ActiveTheme.FeedBottomMargin = Convert.ToInt32(FeedBottomMarginUpDown.Value)
+        AppGlobals.ActiveTheme.FeedBottomMarginByWardrap = Convert.ToInt32(FeedBottomMarginByWrapUpDown.Value)
 
         '	・タイトル文字列
-        AppGlobals.ActiveTheme.lblTitle_forecolor = TitleTextColorButton.BackColor
-        AppGlobals.ActiveTheme.lblTitle_forecolor_mouseover = TitleTextColorHoverButton.BackColor
-        AppGlobals.ActiveTheme.lblTitle_font = TitleSampleLabel.Font
+        AppGlobals.ActiveTheme.TitleTextColor = TitleTextColorButton.BackColor
+        AppGlobals.ActiveTheme.TitleTextColorHover = TitleTextColorHoverButton.BackColor
+        AppGlobals.ActiveTheme.TitleTextFont = TitleSampleLabel.Font
 
         '	・取得アイテム
-        AppGlobals.ActiveTheme.lblLinkText_forecolor = LinkTextColorButton.BackColor
-        AppGlobals.ActiveTheme.lblLinkText_forecolor_mouseover = LinkTextColorHoverButton.BackColor
-        AppGlobals.ActiveTheme.lblLinkTextBold_forecolor = LinkTextBoldColorButton.BackColor
-        AppGlobals.ActiveTheme.lblLinkTextBold_forecolor_mouseover = LinkTextBoldColorHoverButton.BackColor
-        AppGlobals.ActiveTheme.lblLinkTextBold_backcolor = LinkTextBoldBackColorButton.BackColor
-        AppGlobals.ActiveTheme.lblLinkTextBold_backcolor_mouseover = LinkTextBoldBackHoverButton.BackColor
-        AppGlobals.ActiveTheme.lblLinkText_font = LinkSampleLabel.Font
+        AppGlobals.ActiveTheme.LinkTextColor = LinkTextColorButton.BackColor
+        AppGlobals.ActiveTheme.LinkTextColorHover = LinkTextColorHoverButton.BackColor
+        AppGlobals.ActiveTheme.LinkTextBoldColor = LinkTextBoldColorButton.BackColor
+        AppGlobals.ActiveTheme.LinkTextBoldColorHover = LinkTextBoldColorHoverButton.BackColor
+        AppGlobals.ActiveTheme.LinkTextBoldBackColor = LinkTextBoldBackColorButton.BackColor
+        AppGlobals.ActiveTheme.LinkTextBoldBackColorHover = LinkTextBoldBackHoverButton.BackColor
+        AppGlobals.ActiveTheme.LinkTextFont = LinkSampleLabel.Font
 
         '	・取得なし・失敗時の表示
-        AppGlobals.ActiveTheme.lblNoLinkText_forecolor = NoLinkTextColorButton.BackColor
-        AppGlobals.ActiveTheme.lblNoLinkText_font = NoLinkSampleLabel.Font
+        AppGlobals.ActiveTheme.NoLinkTextColor = NoLinkTextColorButton.BackColor
+        AppGlobals.ActiveTheme.NoLinkTextFont = NoLinkSampleLabel.Font
 
-        AppGlobals.ActiveTheme.show_tooltip = ShowTipCheckBox.Checked
-        AppGlobals.ActiveTheme.concurrent_count = Convert.ToInt32(SimultaneousCountUpDown.Value)
+        AppGlobals.ActiveTheme.ShowTipString = ShowTipCheckBox.Checked
+        AppGlobals.ActiveTheme.SimultaneousCount = Convert.ToInt32(SimultaneousCountUpDown.Value)
 
-        AppGlobals.ActiveTheme.thumbnail_span = Convert.ToInt32(ThumbnailUpdateUpDown.Value)
+        AppGlobals.ActiveTheme.ThumbnailUpdateTime = Convert.ToInt32(ThumbnailUpdateUpDown.Value)
     End Sub
 
     Friend Sub LoadSettings()
         '	・フォームの概観
-        OpacityUpDown.Value = AppGlobals.ActiveTheme.Alpha
-        If AppGlobals.ActiveTheme.do_not_resize_formsize Then
+        OpacityUpDown.Value = AppGlobals.ActiveTheme.Opacity
+        If AppGlobals.ActiveTheme.FormHeightTypeIsAuto Then
             AutoSizeRadio.Checked = True
         Else
             ManualSizeRadio.Checked = True
         End If
-        BorderColorButton.BackColor = AppGlobals.ActiveTheme.form_bodercolor
-        BackColorButton.BackColor = AppGlobals.ActiveTheme.form_backcolor
-        ScrollBarColorButton.BackColor = AppGlobals.ActiveTheme.scroll_bar_bar_color
-        ScrollBarHoverButton.BackColor = AppGlobals.ActiveTheme.scroll_bar_bar_color_hover
-        ScrollBackColorButton.BackColor = AppGlobals.ActiveTheme.scroll_bar_back_color
-        ScrollBackHoverButton.BackColor = AppGlobals.ActiveTheme.scroll_bar_back_color_hover
+        BorderColorButton.BackColor = AppGlobals.ActiveTheme.BorderColor
+        BackColorButton.BackColor = AppGlobals.ActiveTheme.BackGroundColor
+        ScrollBarColorButton.BackColor = AppGlobals.ActiveTheme.ScrollBarColor
+        ScrollBarHoverButton.BackColor = AppGlobals.ActiveTheme.ScrollBarColorHover
+        ScrollBackColorButton.BackColor = AppGlobals.ActiveTheme.ScrollBackColor
+        ScrollBackHoverButton.BackColor = AppGlobals.ActiveTheme.ScrollBackColorHover
 
         '	・上下の余白
-        TitleBottomMarginUpDown.Value = AppGlobals.ActiveTheme.lblTitle_margin
-        FeedBottomMarginUpDown.Value = AppGlobals.ActiveTheme.feed_margin_bottom
-        FeedBottomMarginByWrapUpDown.Value = AppGlobals.ActiveTheme.feed_margin_bottom_wordwrap
+        TitleBottomMarginUpDown.Value = AppGlobals.ActiveTheme.TitleTopAndBottomMargin
+        FeedBottomMarginUpDown.Value = AppGlobals.ActiveTheme.FeedBottomMargin
+        FeedBottomMarginByWrapUpDown.Value = AppGlobals.ActiveTheme.FeedBottomMarginByWardrap
 
         '	・タイトル文字列
-        TitleTextColorButton.BackColor = AppGlobals.ActiveTheme.lblTitle_forecolor
-        TitleTextColorHoverButton.BackColor = AppGlobals.ActiveTheme.lblTitle_forecolor_mouseover
-        TitleTextFontButton.Text = AppGlobals.ActiveTheme.lblTitle_font.FontFamily.Name & ", " & AppGlobals.ActiveTheme.lblTitle_font.SizeInPoints & "pt"
+        TitleTextColorButton.BackColor = AppGlobals.ActiveTheme.TitleTextColor
+        TitleTextColorHoverButton.BackColor = AppGlobals.ActiveTheme.TitleTextColorHover
+        TitleTextFontButton.Text = AppGlobals.ActiveTheme.TitleTextFont.FontFamily.Name & ", " & AppGlobals.ActiveTheme.TitleTextFont.SizeInPoints & "pt"
         TooltipHelper.SetToolTip(TitleTextFontButton, TitleTextFontButton.Text)
-        TitleSampleLabel.Font = AppGlobals.ActiveTheme.lblTitle_font
+        TitleSampleLabel.Font = AppGlobals.ActiveTheme.TitleTextFont
 
         '	・取得アイテム
-        LinkTextColorButton.BackColor = AppGlobals.ActiveTheme.lblLinkText_forecolor
-        LinkTextColorHoverButton.BackColor = AppGlobals.ActiveTheme.lblLinkText_forecolor_mouseover
-        LinkTextBoldColorButton.BackColor = AppGlobals.ActiveTheme.lblLinkTextBold_forecolor
-        LinkTextBoldColorHoverButton.BackColor = AppGlobals.ActiveTheme.lblLinkTextBold_forecolor_mouseover
-        LinkTextBoldBackColorButton.BackColor = AppGlobals.ActiveTheme.lblLinkTextBold_backcolor
-        LinkTextBoldBackHoverButton.BackColor = AppGlobals.ActiveTheme.lblLinkTextBold_backcolor_mouseover
-        LinkTextFontButton.Text = AppGlobals.ActiveTheme.lblLinkText_font.FontFamily.Name & ", " & AppGlobals.ActiveTheme.lblLinkText_font.SizeInPoints & "pt"
+        LinkTextColorButton.BackColor = AppGlobals.ActiveTheme.LinkTextColor
+        LinkTextColorHoverButton.BackColor = AppGlobals.ActiveTheme.LinkTextColorHover
+        LinkTextBoldColorButton.BackColor = AppGlobals.ActiveTheme.LinkTextBoldColor
+        LinkTextBoldColorHoverButton.BackColor = AppGlobals.ActiveTheme.LinkTextBoldColorHover
+        LinkTextBoldBackColorButton.BackColor = AppGlobals.ActiveTheme.LinkTextBoldBackColor
+        LinkTextBoldBackHoverButton.BackColor = AppGlobals.ActiveTheme.LinkTextBoldBackColorHover
+        LinkTextFontButton.Text = AppGlobals.ActiveTheme.LinkTextFont.FontFamily.Name & ", " & AppGlobals.ActiveTheme.LinkTextFont.SizeInPoints & "pt"
         TooltipHelper.SetToolTip(LinkTextFontButton, LinkTextFontButton.Text)
-        LinkSampleLabel.Font = AppGlobals.ActiveTheme.lblLinkText_font
+        LinkSampleLabel.Font = AppGlobals.ActiveTheme.LinkTextFont
         ' The bold sample is given the link font here too, matching the font selector.
-        BoldLinkSampleLabel.Font = AppGlobals.ActiveTheme.lblLinkText_font
+        BoldLinkSampleLabel.Font = AppGlobals.ActiveTheme.LinkTextFont
 
 
         '	・取得なし・失敗時の表示
-        NoLinkTextColorButton.BackColor = AppGlobals.ActiveTheme.lblNoLinkText_forecolor
-        NoLinkTextFontButton.Text = AppGlobals.ActiveTheme.lblNoLinkText_font.FontFamily.Name & ", " & AppGlobals.ActiveTheme.lblNoLinkText_font.SizeInPoints & "pt"
+        NoLinkTextColorButton.BackColor = AppGlobals.ActiveTheme.NoLinkTextColor
+        NoLinkTextFontButton.Text = AppGlobals.ActiveTheme.NoLinkTextFont.FontFamily.Name & ", " & AppGlobals.ActiveTheme.NoLinkTextFont.SizeInPoints & "pt"
         TooltipHelper.SetToolTip(NoLinkTextFontButton, NoLinkTextFontButton.Text)
-        NoLinkSampleLabel.Font = AppGlobals.ActiveTheme.lblNoLinkText_font
+        NoLinkSampleLabel.Font = AppGlobals.ActiveTheme.NoLinkTextFont
 
 
-        ShowTipCheckBox.Checked = AppGlobals.ActiveTheme.show_tooltip
-        SimultaneousCountUpDown.Value = AppGlobals.ActiveTheme.concurrent_count
+        ShowTipCheckBox.Checked = AppGlobals.ActiveTheme.ShowTipString
+        SimultaneousCountUpDown.Value = AppGlobals.ActiveTheme.SimultaneousCount
 
-        ThumbnailUpdateUpDown.Value = AppGlobals.ActiveTheme.thumbnail_span
+        ThumbnailUpdateUpDown.Value = AppGlobals.ActiveTheme.ThumbnailUpdateTime
 
         ' This runs last, because the sample labels take their colours from the buttons loaded
         ' above.

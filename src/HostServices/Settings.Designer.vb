@@ -20,7 +20,7 @@ Namespace Global.HostServices
 
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)> _
     Private Shared Sub AutoSaveSettings(ByVal sender As Global.System.Object, ByVal e As Global.System.EventArgs)
-        If AppContext.AppInfo.SaveMySettingsOnExit Then
+        If My.Application.SaveMySettingsOnExit Then
             SettingsProvider.Settings.Save()
         End If
     End Sub
@@ -32,7 +32,7 @@ Namespace Global.HostServices
                If Not addedHandler Then
                     SyncLock addedHandlerLockObject
                         If Not addedHandler Then
-                            AddHandler AppContext.AppInfo.Shutdown, AddressOf AutoSaveSettings
+                            AddHandler My.Application.Shutdown, AddressOf AutoSaveSettings
                             addedHandler = True
                         End If
                     End SyncLock
