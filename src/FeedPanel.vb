@@ -154,7 +154,7 @@ Public Class FeedPanel
         End If
 
         '取得開始
-        Me.bgwGet.RunWorkerAsync()          '取得開始
+        Me.bgwGet.RunWorkerAsync(strWork)          '取得開始
     End Sub
 
     Private Sub DisabledAllControl()
@@ -789,14 +789,14 @@ Public Class FeedPanel
             oSettings.MaxCharactersFromEntities = 65536   'エンティティから展開する最大文字数
             Dim vWorkVrMain_Vr_RssPsr As System.Xml.XmlReader = Nothing
             Try
-                vWorkVrMain_Vr_RssPsr = System.Xml.XmlReader.Create(_session.Options.Route, oSettings)
+                vWorkVrMain_Vr_RssPsr = System.Xml.XmlReader.Create(CStr(e.Argument), oSettings)
             Catch ex As Exception        '直接読み込めない場合
                 System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls11 Or System.Net.SecurityProtocolType.Tls12
                 Dim Client As System.Net.WebClient = New System.Net.WebClient()
                 Client.Headers("Accept") = "application/x-ms-application, image/jpeg, application/xaml+xml, image/gif, image/pjpeg, application/x-ms-xbap, application/x-shockwave-flash, application/vnd.ms-excel, application/vnd.ms-powerpoint, application/msword, */*"
                 Client.Headers("User-Agent") = "Mozilla/4.0 (compatible; MSIE 8.0; Windows NT 6.1; WOW64; Trident/4.0; SLCC2; .NET CLR 2.0.50727; .NET CLR 3.5.30729; .NET CLR 3.0.30729; Media Center PC 6.0; MDDC)"
                 '開く
-                Dim Data As System.IO.Stream = Client.OpenRead(_session.Options.Route)
+                Dim Data As System.IO.Stream = Client.OpenRead(CStr(e.Argument))
                 Dim Reader As System.IO.StreamReader = New System.IO.StreamReader(Data, System.Text.Encoding.GetEncoding("UTF-8"))    'UTF-8
                 Dim strDate As String = Reader.ReadToEnd()
                 '閉じる

@@ -466,6 +466,8 @@ Partial Public Class MainForm
     Private Sub RemoveLastFeed()
         Dim last As Integer = _feeds.Length - 1
         Me.pneFeed2.Controls.Remove(_feeds(last))
+        ' The removed panel is disposed so that its refresh timer stops with it.
+        _feeds(last).Dispose()
         If last = 0 Then
             ' ReDim to -1 leaves an empty array rather than Nothing, so later _feeds.Length checks
             ' still work.

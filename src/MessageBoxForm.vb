@@ -17,8 +17,10 @@ Public Class MessageBoxForm
         CloseTimer.Enabled = False
 
         '閉じるボタン押下時、エスケープボタンを押したことにする。
-        If (e.CloseReason = CloseReason.UserClosing) Then
-            ' Title-bar close or Alt+F4 returns the Cancel button's result rather than none.
+        If (e.CloseReason = CloseReason.UserClosing) AndAlso (Me.DialogResult = DialogResult.None OrElse Me.DialogResult = DialogResult.Cancel) Then
+            ' Title-bar close, Alt+F4 or the countdown returns the Cancel button's result rather
+            ' than none. A clicked button keeps its own result: Mono reports its close as
+            ' UserClosing too.
             Me.DialogResult = Me.CancelButton.DialogResult
         End If
     End Sub

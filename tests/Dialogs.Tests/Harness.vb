@@ -29,6 +29,10 @@ Friend Module Harness
     ''' Empties the program's settings store and the notice answer of an earlier test.
     ''' </summary>
     Friend Sub ResetState()
+        For Each open As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            open.Close()
+        Next
+        PumpFor(0.5)
         Try
             DeleteSetting(AppName)
         Catch ex As ArgumentException
@@ -111,9 +115,45 @@ Friend Module Harness
         Return Descendants(Of Global.Dialogs.FeedItemControl)(feed).OrderBy(Function(i) i.Top).Select(Function(i) i.GetItemText()).ToArray()
     End Function
 
+    ''' <summary>
+    ''' A private field, or a private WithEvents member (a property over a field), by name.
+    ''' </summary>
     Friend Function GetField(ByVal target As Object, ByVal name As String) As Object
-        Return target.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(target)
+        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+        Dim prop As PropertyInfo = target.GetType().GetProperty(name, flags)
+        If prop IsNot Nothing Then Return prop.GetValue(target, Nothing)
+        Return target.GetType().GetField(name, flags).GetValue(target)
     End Function
+
+    ''' <summary>
+    ''' Shows the main window as the start does and waits until every feed's first fetch is done.
+    ''' </summary>
+    Friend Function StartApp(ByVal feedCount As Integer) As Global.Dialogs.MainForm
+        Dim form As Global.Dialogs.MainForm = Global.Dialogs.My.MyProject.Forms.MainForm
+        form.Show()
+        Assert.True(Pump(Function() Feeds(form).Length = feedCount AndAlso Feeds(form).All(AddressOf Fetched), 40), "the feeds were not fetched")
+        Return form
+    End Function
+
+    Friend Sub CloseApp(ByVal form As Form)
+        If Not form.IsDisposed Then form.Close()
+        Pump(Function() form.IsDisposed)
+    End Sub
+
+    Friend Function Fetched(ByVal feed As Global.Dialogs.FeedPanel) As Boolean
+        Return feed._session.Range.Start <> Date.MinValue AndAlso Not DirectCast(GetField(feed, "bgwGet"), ComponentModel.BackgroundWorker).IsBusy
+    End Function
+
+    ''' <summary>
+    ''' Makes the feed's refresh timer tick at once and waits for the fetch it starts to end.
+    ''' </summary>
+    Friend Sub TickNow(ByVal feed As Global.Dialogs.FeedPanel)
+        Dim timer As Timer = DirectCast(GetField(feed, "timGet"), Timer)
+        Dim before As Date = feed._session.Range.Start
+        timer.Interval = 10
+        timer.Enabled = True
+        Pump(Function() feed._session.Range.Start <> before AndAlso Fetched(feed), 30)
+    End Sub
 
     ''' <summary>
     ''' Acts on the next open form that fits, from a timer that runs inside its modal loop.
@@ -171,11 +211,20 @@ Friend NotInheritable Class StandInServer
     Friend ReadOnly DataFolder As String = Path.Combine(Path.GetTempPath(), "standin-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly _process As Process
 
+    ' The request lines the server printed, such as "GET http://host/path?query".
+    Friend ReadOnly Requests As New List(Of String)
+
     Friend Sub New(Optional ByVal noticeItems As String = "<infoSuccess>1</infoSuccess>")
         Directory.CreateDirectory(DataFolder)
         WriteNotice(noticeItems)
         Dim proxy As New Uri(Environment.GetEnvironmentVariable("http_proxy"))
         _process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(Path.GetDirectoryName(GetType(StandInServer).Assembly.Location), "NoticeServer.exe") & """ " & proxy.Port & " """ & DataFolder & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        AddHandler _process.OutputDataReceived, Sub(sender, e)
+                                                    SyncLock Requests
+                                                        If e.Data IsNot Nothing Then Requests.Add(e.Data)
+                                                    End SyncLock
+                                                End Sub
+        _process.BeginOutputReadLine()
         Dim until As DateTime = DateTime.Now.AddSeconds(20)
         Do
             Try
@@ -194,6 +243,17 @@ Friend NotInheritable Class StandInServer
     Friend Sub WriteNotice(ByVal noticeElements As String)
         WriteFile("soft_message/superfeedreader/index.xml", Rss2("notice", "http://www.feedsoft.example/", noticeElements, Rss2Item("Notice item", "http://www.feedsoft.example/n/1.html", "Mon, 14 Dec 2026 09:00:00 +0900")))
     End Sub
+
+    ''' <summary>
+    ''' Waits until the server has printed at least count request lines that start so.
+    ''' </summary>
+    Friend Function Saw(ByVal start As String, Optional ByVal count As Integer = 1, Optional ByVal seconds As Double = 10) As Boolean
+        Return Pump(Function()
+                        SyncLock Requests
+                            Return Requests.Where(Function(r) r.StartsWith(start)).Count() >= count
+                        End SyncLock
+                    End Function, seconds)
+    End Function
 
     Friend Sub WriteFile(ByVal relativePath As String, ByVal content As String)
         Dim target As String = Path.Combine(DataFolder, relativePath)
