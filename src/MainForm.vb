@@ -276,6 +276,31 @@ Partial Public Class MainForm
         End If
     End Sub
 
+    ''' <summary>
+    ''' Starts a drag with the left button when no fetch runs and the cursor offers one. The
+    ''' widest the window may become is the work area under it, and the dock preview is shown
+    ''' at the dock rectangle only while docked; OnFormMouseMove shows it near an edge.
+    ''' </summary>
+    Private Sub OnFormMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
+        If (e.Button And MouseButtons.Left) <> MouseButtons.Left OrElse _activeFetchCount > 0 Then
+            Exit Sub
+        End If
+        If Me.Cursor = Cursors.IBeam OrElse Me.Cursor = Cursors.No Then
+            Exit Sub
+        End If
+        _origin = e.Location
+        _isDragging = True
+        Dim area As AppBarModule.DockRect = AppBarModule.Manager.GetDockArea(CInt(Me.Left + Me.Width / 2), CInt(Me.Top + Me.Height / 2))
+        _maxWidth = area.Right - area.Left
+        _dockForm = New DockForm()
+        _dockForm.Owner = Me
+        If AppBarModule.Manager.GetDockSide() <> AppBarModule.DockSide.Floating Then
+            Dim rect As AppBarModule.DockRect = AppBarModule.Manager.GetDockRect()
+            _dockForm.SetDesktopBounds(rect.Left, rect.Top, rect.Right - rect.Left, rect.Bottom - rect.Top)
+            _dockForm.Show()
+        End If
+    End Sub
+
     Private Sub CheckDockMode()
         If _appSettings.AppMode <> AppBarModule.DockSide.Floating Then
         End If
@@ -1277,7 +1302,7 @@ Partial Public Class MainForm
         UpdateLineColors()
     End Sub
 
-    Private Sub OnFormBoundsChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Move, Me.Resize
+    Private Sub OnFormBoundsChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
         SyncHoverWindow()
     End Sub
 

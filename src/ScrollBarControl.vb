@@ -178,7 +178,7 @@ Partial Public Class ScrollBarControl
   End Sub
 
 
-  Private Sub pneScroll_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+  Private Sub pneScroll_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
     If e.Button = Windows.Forms.MouseButtons.Left Then
       If (Me.Maximum = 0) Then
         Exit Sub
