@@ -28,7 +28,16 @@ Friend Module Harness
     ''' <summary>
     ''' Empties the program's settings store and the notice answer of an earlier test.
     ''' </summary>
+    ''' <summary>
+    ''' Answers that no dialog took yet; a new test drops them.
+    ''' </summary>
+    Private ReadOnly PendingAnswers As New List(Of Timer)
+
     Friend Sub ResetState()
+        For Each timer As Timer In PendingAnswers
+            timer.Dispose()
+        Next
+        PendingAnswers.Clear()
         For Each open As Form In Application.OpenForms.Cast(Of Form)().ToList()
             open.Close()
         Next
@@ -42,11 +51,12 @@ Friend Module Harness
     End Sub
 
     ''' <summary>
-    ''' Stores a feed as MainForm.OnFormClosing writes it.
+    ''' Stores a feed as MainForm.OnFormClosing writes it; the count is that of the slots, the
+    ''' notice feed's included.
     ''' </summary>
     Friend Sub StoreFeed(ByVal index As Integer, ByVal url As String, Optional ByVal bold As String = "", Optional ByVal hide As String = "", Optional ByVal onlyBold As Boolean = False, Optional ByVal maxCount As Integer = 10, Optional ByVal noCache As Boolean = False)
         Dim section As String = "feed\" & index.ToString()
-        SaveSetting(AppName, "feed", "count", index.ToString())
+        SaveSetting(AppName, "feed", "count", (index + 1).ToString())
         SaveSetting(AppName, section, "Url", url)
         SaveSetting(AppName, section, "Timer", "10")
         SaveSetting(AppName, section, "MaxCount", maxCount.ToString())
@@ -160,11 +170,13 @@ Friend Module Harness
     ''' </summary>
     Friend Sub WhenShown(ByVal fits As Func(Of Form, Boolean), ByVal action As Action(Of Form))
         Dim timer As New Timer With {.Interval = 100}
+        PendingAnswers.Add(timer)
         AddHandler timer.Tick, Sub()
                                    For Each f As Form In Application.OpenForms
                                        If f.Visible AndAlso fits(f) Then
                                            timer.Stop()
                                            timer.Dispose()
+                                           PendingAnswers.Remove(timer)
                                            action(f)
                                            Return
                                        End If

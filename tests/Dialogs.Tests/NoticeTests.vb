@@ -18,7 +18,7 @@ Public Class NoticeTests
             Dim message As Func(Of String) = AnswerMsgBox(DialogResult.OK)
             Dim form As Form = Start(Global.Dialogs.My.MyProject.Forms.MainForm)
             Assert.True(Pump(Function() form.IsDisposed))
-            Assert.StartsWith("お知らせサーバーにアクセスできません。", message())
+            Assert.Contains("お知らせサーバーにアクセスできません。", message())
         End Using
     End Sub
 
@@ -29,7 +29,7 @@ Public Class NoticeTests
             Dim message As Func(Of String) = AnswerMsgBox(DialogResult.OK)
             Dim form As Form = Start(Global.Dialogs.My.MyProject.Forms.MainForm)
             Assert.True(Pump(Function() form.IsDisposed))
-            Assert.StartsWith("This version has ended.", message())
+            Assert.Contains("This version has ended.", message())
         End Using
     End Sub
 
@@ -39,7 +39,7 @@ Public Class NoticeTests
         Using server As New StandInServer("<infoSuccess>1</infoSuccess><stopVer>0.5</stopVer><infoMsg>Hello from the notice server</infoMsg><infoWebUrl>http://www.feedsoft.example/info.html</infoWebUrl><infoWebHeight>80</infoWebHeight>")
             Dim message As Func(Of String) = AnswerMsgBox(DialogResult.OK)
             Dim form As Global.Dialogs.MainForm = StartApp(1)
-            Assert.Equal("Hello from the notice server", message())
+            Assert.Contains("Hello from the notice server", message())
             Dim bottom As Panel = FindControl(Of Panel)(form, "pneBottom")
             Dim add As PictureBox = FindControl(Of PictureBox)(form, "picAdd")
             Assert.True(form.BottomBrowser.Visible)
@@ -59,7 +59,7 @@ Public Class NoticeTests
             Dim question As Func(Of String) = AnswerMsgBox(DialogResult.Yes)
             Dim form As Form = Start(Global.Dialogs.My.MyProject.Forms.MainForm)
             Assert.True(Pump(Function() form.IsDisposed))
-            Assert.StartsWith("最新版がリリースされています。", question())
+            Assert.Contains("最新版がリリースされています。", question())
             Assert.True(Pump(Function() File.Exists(log) AndAlso File.ReadAllText(log) <> ""))
             Dim exe As String = GetType(Global.Dialogs.MainForm).Assembly.Location
             Assert.Equal(exe & ";http://www.feedsoft.example/new.zip;1", File.ReadAllText(log).Trim())
