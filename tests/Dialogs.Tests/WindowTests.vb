@@ -113,6 +113,16 @@ Public Class WindowTests
             ' A click on the track below the thumb pages down by a tenth of the range.
             Click(bar, bar.Width \ 2, bar.Height - 3)
             Assert.Equal(30 + CInt(bar.Maximum / 10), bar.Value)
+            ' The thumb is dragged to the bottom of the track (the bar is narrower than the thumb).
+            Dim thumb As Control = bar.Controls(0)
+            Dim grab As Point = thumb.PointToScreen(New Point(2, 5))
+            XInput("mousemove " & grab.X & " " & grab.Y)
+            XInput("mousedown 1")
+            For i As Integer = 1 To 5
+                XInput("mousemove " & grab.X & " " & (grab.Y + 80 * i))
+            Next
+            XInput("mouseup 1")
+            Assert.Equal(bar.Maximum, bar.Value)
             Click(form.ScrollUpPicture)
             Assert.Equal(0, bar.Value)
 
