@@ -69,11 +69,7 @@ Public Class CaptureWindow
     Friend Sub CloseWindow()
         UpdateTimer.Enabled = False
         _windowHandle = IntPtr.Zero
-        Dim oldImage As Image = picView.Image
-        picView.Image = _buttonImage
-        If oldImage IsNot _buttonImage AndAlso oldImage IsNot Nothing Then
-            oldImage.Dispose()
-        End If
+        ShowImage(_buttonImage)
         RaiseEvent WindowClosed()
     End Sub
 
@@ -107,6 +103,13 @@ Public Class CaptureWindow
         PrintWindow(_windowHandle, dc, 0)
         g.ReleaseHdc(dc)
         g.Dispose()
+        ShowImage(image)
+    End Sub
+
+    ''' <summary>
+    ''' Shows the image and disposes the window image it replaces; the button face is kept.
+    ''' </summary>
+    Private Sub ShowImage(ByVal image As Image)
         Dim oldImage As Image = picView.Image
         picView.Image = image
         If oldImage IsNot _buttonImage AndAlso oldImage IsNot Nothing Then

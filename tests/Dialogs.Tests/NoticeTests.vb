@@ -3,20 +3,13 @@
 ''' </summary>
 Public Class NoticeTests
 
-    ''' <summary>
-    ''' Shows the main window; the notice that the server answers decides the rest.
-    ''' </summary>
-    Private Shared Function Start(ByVal form As Form) As Form
-        form.Show()
-        Return form
-    End Function
-
     <Fact>
     Public Sub WithoutInfoSuccessTheProgramSaysSoAndCloses()
         ResetState()
         Using server As New StandInServer("")
             Dim message As Func(Of String) = AnswerMsgBox(DialogResult.OK)
-            Dim form As Form = Start(Global.Dialogs.My.MyProject.Forms.MainForm)
+            Dim form As Form = Global.Dialogs.My.MyProject.Forms.MainForm
+            form.Show()
             Assert.True(Pump(Function() form.IsDisposed))
             Assert.Contains("お知らせサーバーにアクセスできません。", message())
         End Using
@@ -27,7 +20,8 @@ Public Class NoticeTests
         ResetState()
         Using server As New StandInServer("<infoSuccess>1</infoSuccess><stopVer>" & AppVersion & "</stopVer><stopMsg>This version has ended.</stopMsg>")
             Dim message As Func(Of String) = AnswerMsgBox(DialogResult.OK)
-            Dim form As Form = Start(Global.Dialogs.My.MyProject.Forms.MainForm)
+            Dim form As Form = Global.Dialogs.My.MyProject.Forms.MainForm
+            form.Show()
             Assert.True(Pump(Function() form.IsDisposed))
             Assert.Contains("This version has ended.", message())
         End Using
@@ -57,7 +51,8 @@ Public Class NoticeTests
         If File.Exists(log) Then File.Delete(log)
         Using server As New StandInServer("<infoSuccess>1</infoSuccess><upgradePath>http://www.feedsoft.example/new.zip</upgradePath><upgradeIsZip>1</upgradeIsZip>")
             Dim question As Func(Of String) = AnswerMsgBox(DialogResult.Yes)
-            Dim form As Form = Start(Global.Dialogs.My.MyProject.Forms.MainForm)
+            Dim form As Form = Global.Dialogs.My.MyProject.Forms.MainForm
+            form.Show()
             Assert.True(Pump(Function() form.IsDisposed))
             Assert.Contains("最新版がリリースされています。", question())
             Assert.True(Pump(Function() File.Exists(log) AndAlso File.ReadAllText(log) <> ""))
