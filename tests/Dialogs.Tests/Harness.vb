@@ -42,6 +42,9 @@ Friend Module Harness
             open.Close()
         Next
         PumpFor(0.5)
+        ' A window that closes on a press (the close button) never sees the release, and Mono then
+        ' takes the left button as held in every later move; the test process goes on, so clear it.
+        GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("MouseState", BindingFlags.Static Or BindingFlags.NonPublic).SetValue(Nothing, MouseButtons.None)
         Try
             DeleteSetting(AppName)
         Catch ex As ArgumentException
@@ -97,8 +100,23 @@ Friend Module Harness
     End Sub
 
     Friend Sub Click(ByVal target As Control, Optional ByVal x As Integer = -1, Optional ByVal y As Integer = -1)
-        Dim p As Point = target.PointToScreen(New Point(If(x < 0, target.Width \ 2, x), If(y < 0, target.Height \ 2, y)))
-        XInput("mousemove " & p.X & " " & p.Y & " click 1")
+        ' A window just shown may not take input yet; the click is sent again until the control
+        ' or a control inside it has seen the press.
+        Dim seen As Boolean = False
+        Dim watch As MouseEventHandler = Sub(sender, e) seen = True
+        Dim watched As List(Of Control) = Descendants(Of Control)(target)
+        watched.Add(target)
+        For Each c As Control In watched
+            AddHandler c.MouseDown, watch
+        Next
+        For attempt As Integer = 1 To 5
+            Dim p As Point = target.PointToScreen(New Point(If(x < 0, target.Width \ 2, x), If(y < 0, target.Height \ 2, y)))
+            XInput("mousemove " & p.X & " " & p.Y & " click 1")
+            If Pump(Function() seen, 2) Then Exit For
+        Next
+        For Each c As Control In watched
+            RemoveHandler c.MouseDown, watch
+        Next
     End Sub
 
     Friend Function FindControl(Of T As Control)(ByVal parent As Control, ByVal name As String) As T
@@ -146,6 +164,9 @@ Friend Module Harness
     End Function
 
     Friend Sub CloseApp(ByVal form As Form)
+        ' A fetch that still runs when the window closes completes on a disposed panel, whose timer
+        ' then starts again and ticks into a later test; the close waits for it.
+        Pump(Function() Descendants(Of Global.Dialogs.FeedPanel)(form).All(Function(f) Not DirectCast(GetField(f, "bgwGet"), ComponentModel.BackgroundWorker).IsBusy))
         If Not form.IsDisposed Then form.Close()
         Pump(Function() form.IsDisposed)
     End Sub
