@@ -1,25 +1,9 @@
-Imports System.Runtime.InteropServices
-
 ''' <summary>
 ''' The capture button at the bottom right of the main window. A click picks a window with
 ''' WindowPickerForm and shows its live image in the band MainForm opens for it; a click on the
 ''' image closes it again.
 ''' </summary>
 Public Class CaptureWindow
-    <DllImport("user32.dll", EntryPoint:="GetWindowRect", CharSet:=CharSet.Auto)>
-    Private Shared Function GetWindowRect(ByVal p0 As System.IntPtr, ByRef p1 As WindowRect) As Boolean
-    End Function
-    <DllImport("User32.dll", EntryPoint:="PrintWindow")>
-    Private Shared Function PrintWindow(p0 As IntPtr, p1 As IntPtr, p2 As Integer) As Boolean
-    End Function
-
-    Private Structure WindowRect
-        Public Left As Integer
-        Public Top As Integer
-        Public Right As Integer
-        Public Bottom As Integer
-    End Structure
-
     Public Event WindowOpened()
     Public Event WindowClosed()
 
@@ -85,22 +69,22 @@ Public Class CaptureWindow
     End Sub
 
     ''' <summary>
-    ''' Takes the picked window's image with PrintWindow, as WindowPickerForm takes its
-    ''' thumbnails.
+    ''' Takes the picked window's image with WindowPickerForm's PrintWindow, as the picker takes
+    ''' its thumbnails.
     ''' </summary>
     Private Sub TakeImage()
         If Not IsWindowOpen Then
             Exit Sub
         End If
-        Dim r As WindowRect
-        GetWindowRect(_windowHandle, r)
+        Dim r As WindowPickerForm.WindowRect
+        WindowPickerForm.GetWindowRect(_windowHandle, r)
         If r.Right - r.Left <= 0 OrElse r.Bottom - r.Top <= 0 Then
             Exit Sub
         End If
         Dim image As New Bitmap(r.Right - r.Left, r.Bottom - r.Top)
         Dim g As Graphics = Graphics.FromImage(image)
         Dim dc As IntPtr = g.GetHdc
-        PrintWindow(_windowHandle, dc, 0)
+        WindowPickerForm.PrintWindow(_windowHandle, dc, 0)
         g.ReleaseHdc(dc)
         g.Dispose()
         ShowImage(image)

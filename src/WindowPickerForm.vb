@@ -10,10 +10,10 @@ Public Class WindowPickerForm
     Public Shared Function GetParent(ByVal hWnd As IntPtr) As IntPtr
     End Function
     <DllImport("user32.dll", EntryPoint:="GetWindowRect", CharSet:=CharSet.Auto)>
-    Private Shared Function GetWindowRect(ByVal p0 As System.IntPtr, ByRef p1 As WindowRect) As Boolean
+    Friend Shared Function GetWindowRect(ByVal p0 As System.IntPtr, ByRef p1 As WindowRect) As Boolean
     End Function
     <DllImport("User32.dll", EntryPoint:="PrintWindow")>
-    Private Shared Function PrintWindow(p0 As IntPtr, p1 As IntPtr, p2 As Integer) As Boolean
+    Friend Shared Function PrintWindow(p0 As IntPtr, p1 As IntPtr, p2 As Integer) As Boolean
     End Function
 
     Private Delegate Function EnumWindowsProc(hWnd As IntPtr, lParam As Integer) As Boolean
@@ -32,7 +32,7 @@ Public Class WindowPickerForm
     Private Shared Function GetWindowLong(ByVal hWnd As IntPtr, ByVal index As Integer) As Integer
     End Function
 
-    Private Structure WindowRect
+    Friend Structure WindowRect
         Public Left As Integer
         Public Top As Integer
         Public Right As Integer
