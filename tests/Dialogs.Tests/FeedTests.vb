@@ -116,7 +116,7 @@ Public Class FeedTests
             Dim lockedWhileBusy As Boolean = True
             Dim addButton As PictureBox = FindControl(Of PictureBox)(form, "picAdd")
             Assert.True(Pump(Function()
-                                 Dim busy As Integer = Feeds(form).Where(Function(p) DirectCast(GetField(p, "bgwGet"), ComponentModel.BackgroundWorker).IsBusy).Count()
+                                 Dim busy As Integer = Feeds(form).Where(AddressOf Fetching).Count()
                                  most = Math.Max(most, busy)
                                  If busy > 0 AndAlso addButton.Enabled Then lockedWhileBusy = False
                                  Return Feeds(form).Length = 4 AndAlso Feeds(form).All(AddressOf Fetched)

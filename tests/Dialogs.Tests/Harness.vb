@@ -26,13 +26,13 @@ Friend Module Harness
     End Property
 
     ''' <summary>
-    ''' Empties the program's settings store and the notice answer of an earlier test.
-    ''' </summary>
-    ''' <summary>
     ''' Answers that no dialog took yet; a new test drops them.
     ''' </summary>
     Private ReadOnly PendingAnswers As New List(Of Timer)
 
+    ''' <summary>
+    ''' Empties the program's settings store and the notice answer of an earlier test.
+    ''' </summary>
     Friend Sub ResetState()
         For Each timer As Timer In PendingAnswers
             timer.Dispose()
@@ -166,13 +166,20 @@ Friend Module Harness
     Friend Sub CloseApp(ByVal form As Form)
         ' A fetch that still runs when the window closes completes on a disposed panel, whose timer
         ' then starts again and ticks into a later test; the close waits for it.
-        Pump(Function() Descendants(Of Global.Dialogs.FeedPanel)(form).All(Function(f) Not DirectCast(GetField(f, "bgwGet"), ComponentModel.BackgroundWorker).IsBusy))
+        Pump(Function() Not Descendants(Of Global.Dialogs.FeedPanel)(form).Any(AddressOf Fetching))
         If Not form.IsDisposed Then form.Close()
         Pump(Function() form.IsDisposed)
     End Sub
 
     Friend Function Fetched(ByVal feed As Global.Dialogs.FeedPanel) As Boolean
-        Return feed._session.Range.Start <> Date.MinValue AndAlso Not DirectCast(GetField(feed, "bgwGet"), ComponentModel.BackgroundWorker).IsBusy
+        Return feed._session.Range.Start <> Date.MinValue AndAlso Not Fetching(feed)
+    End Function
+
+    ''' <summary>
+    ''' Whether the feed's fetch worker runs.
+    ''' </summary>
+    Friend Function Fetching(ByVal feed As Global.Dialogs.FeedPanel) As Boolean
+        Return DirectCast(GetField(feed, "bgwGet"), ComponentModel.BackgroundWorker).IsBusy
     End Function
 
     ''' <summary>
