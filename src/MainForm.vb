@@ -850,6 +850,7 @@ Partial Public Class MainForm
         ' Sessions are swapped rather than panels, so each panel's Name still matches its index.
         _feeds(index - 1).SetSession(current, False)
         _feeds(index).SetSession(previous, False)
+        UpdateLayout(False)
     End Sub
 
     Private Sub OnFeedMoveDown(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -861,6 +862,7 @@ Partial Public Class MainForm
         Dim following As AppGlobals.FeedDocument = _feeds(index + 1)._session
         _feeds(index + 1).SetSession(current, False)
         _feeds(index).SetSession(following, False)
+        UpdateLayout(False)
     End Sub
 
     Private Sub UpdateLayout(ByVal clear As Boolean)
