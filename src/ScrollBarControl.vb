@@ -73,7 +73,7 @@ Partial Public Class ScrollBarControl
       ' The event fires only when the stored value actually changed, so repeating an assignment
       ' raises nothing.
       If oldValue <> Me.myValue Then
-        RaiseEvent ScrollChanged(newValue)
+        RaiseEvent ScrollChanged(Me.myValue)
       End If
 
     End Set

@@ -125,6 +125,10 @@ Public Class WindowTests
             Assert.Equal(bar.Maximum, bar.Value)
             Click(form.ScrollUpPicture)
             Assert.Equal(0, bar.Value)
+            ' Near the end a track click stops at the end, and so does the list.
+            bar.Value = bar.Maximum - 30
+            Click(bar, bar.Width \ 2, bar.Height - 3)
+            Assert.Equal({bar.Maximum, -bar.Maximum}, {bar.Value, FindControl(Of Control)(form, "pneFeed2").Top})
 
             Dim size As Single = Global.Dialogs.AppGlobals.ActiveTheme.LinkTextFont.Size
             XInput("mousemove " & p.X & " " & p.Y & " keydown ctrl click 4 keyup ctrl")
