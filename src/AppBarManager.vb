@@ -217,7 +217,7 @@ Public Class AppBarManager
                 barData.Bounds.Left = uMonitor.Left
                 barData.Bounds.Right = barData.Bounds.Left + currentsize
             Case AppBarModule.DockSide.Right
-                barData.Bounds.Right = barData.Bounds.Right
+                barData.Bounds.Right = uMonitor.Right
                 barData.Bounds.Left = uMonitor.Right - currentsize
             Case Else
                 ShowMessage("err:不明なエラー", MsgBoxStyle.Critical, My.Application.Info.Title, 0)

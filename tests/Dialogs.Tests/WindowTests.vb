@@ -67,6 +67,12 @@ Public Class WindowTests
             Drag(form, 150, 15, 400, 100)
             Assert.Equal(Global.Dialogs.AppBarModule.DockSide.Floating, Global.Dialogs.AppBarModule.Manager.GetDockSide())
             Assert.Equal(400, form.Left)
+            ' A right bar that the working area's edge has moved from is realigned to that edge at
+            ' its width (the shell's position notice).
+            Dim manager As Global.Dialogs.AppBarManager = Global.Dialogs.AppBarModule.Manager
+            manager.Dock(Global.Dialogs.AppBarModule.DockSide.Right, New Global.Dialogs.AppBarModule.DockRect With {.Left = area.Right - 400, .Top = area.Top, .Right = area.Right - 100, .Bottom = area.Bottom})
+            manager.RealignDock()
+            Assert.Equal({area.Right - 300, area.Right}, {manager.GetDockRect().Left, manager.GetDockRect().Right})
             CloseApp(form)
         End Using
     End Sub
