@@ -130,7 +130,9 @@ Public Class FeedItemControl
 
             'テキストをフィードデータ表示用形式に変換する場合
             Dim i_Sf As New StringFormat
-            Dim i_Bmp As New Bitmap(Me.Width, Me.Height)
+            ' A row collapsed by empty text has height 0, which a bitmap can't take; only the
+            ' Graphics is needed, for measuring.
+            Dim i_Bmp As New Bitmap(Me.Width, Max(Me.Height, 1))
             Dim i_G As Graphics = Graphics.FromImage(i_Bmp)
 
             ' These flags must match the ones in Paint so that the measured height equals the

@@ -27,6 +27,11 @@ Public Class FeedTests
             Assert.Equal({"Two", "One", "Atom"}, f.Skip(1).Select(Function(p) p._session.Credentials.UserName).ToArray())
             Assert.Equal({"http://two.example/", "http://one.example/", "http://atom.example/"}, f.Skip(1).Select(Function(p) p._session.Credentials.Password).ToArray())
             Assert.Equal("http://atom.example/2", f(3)._session.Items(0).Link)
+            ' A row collapsed by empty text takes the height of the text it gets next.
+            Dim row As Global.Dialogs.FeedItemControl = Descendants(Of Global.Dialogs.FeedItemControl)(f(1))(0)
+            row.SetItem("", "", Date.MinValue, False, False, False)
+            row.SetItem("again", "http://two.example/3", Date.MinValue, False, False, False)
+            Assert.True(row.Height > 0)
             CloseApp(form)
         End Using
     End Sub
