@@ -69,6 +69,7 @@ Public Class OptionsForm ''オプション設定フォーム
         If cd.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             CType(sender, Button).BackColor = cd.Color
             Call ChangeBackColor()
+            Call Change()
         End If
         cd = Nothing
     End Sub

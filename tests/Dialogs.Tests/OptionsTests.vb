@@ -15,7 +15,12 @@ Public Class OptionsTests
             Dim form As Global.Dialogs.MainForm = StartApp(1)
             Dim applyAfterClick As Boolean = True
             Dim pagesShown As Boolean = False
+            Dim applyAfterColour As Boolean = False
             WithOptions(form, Sub(d)
+                                  ' A colour taken in its dialog alone enables Apply.
+                                  WhenShown(Function(f) f.GetType().Name = "DialogForm", Sub(f) f.DialogResult = DialogResult.OK)
+                                  d.BorderColorButton.PerformClick()
+                                  applyAfterColour = d.ApplyButton.Enabled
                                   d.OptionsList.Items(1).Selected = True
                                   pagesShown = d.FeedPanel.Visible AndAlso Not d.GeneralPanel.Visible
                                   d.OpacityUpDown.Value = 80
@@ -25,6 +30,7 @@ Public Class OptionsTests
                                   applyAfterClick = d.ApplyButton.Enabled
                                   Click(DirectCast(GetField(d, "btnOK"), Button))
                               End Sub)
+            Assert.True(applyAfterColour)
             Assert.True(pagesShown)
             Assert.False(applyAfterClick)
             Assert.Equal(80, Global.Dialogs.AppGlobals.ActiveTheme.Opacity)
