@@ -275,6 +275,8 @@ Public Class FeedAddForm
         If (CboList.SelectedIndex <> 1) Then
             CboList.SelectedIndex = 1
         End If
+        ' A header click then goes back to the custom entry that the typed address belongs to.
+        _lastsindex = CboList.SelectedIndex
         _updating = False
         Call UpdateStatus()
     End Sub
