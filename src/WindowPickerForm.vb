@@ -61,6 +61,12 @@ Public Class WindowPickerForm
         bg_dark.Dispose()
         bg_dark = Nothing
         capturedProcess = Nothing
+        ' A PictureBox does not dispose its Image, so the full-size thumbnails are released here.
+        For Each thumbnail As PictureBox In Me.Controls.OfType(Of PictureBox)()
+            Dim thumbnailImage As Image = thumbnail.Image
+            thumbnail.Image = Nothing
+            thumbnailImage.Dispose()
+        Next
     End Sub
 
     Private Sub d_window_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
