@@ -811,7 +811,7 @@ Partial Public Class MainForm
             ' A run from a path containing "\bin\" raises an error, so the updater is not started
             ' from a build folder. The message is shown instead.
             If exePath.IndexOf("\bin\") <> -1 Then
-                Err.Raise(&HFFFF&, "開発環境では実行不可")
+                Err.Raise(&HFFFF&, , "開発環境では実行不可")
             End If
             'ダウンロードexe起動
             Dim startInfo As System.Diagnostics.ProcessStartInfo
@@ -1000,8 +1000,10 @@ Partial Public Class MainForm
             Dim borderColor As Color = AppGlobals.ActiveTheme.BorderColor
             ' A 5 px bar is drawn 50 px in from each side at y 4, plus a 1 px border on the form's
             ' edge.
-            e.Graphics.FillRectangle(New SolidBrush(borderColor), 50, 4, Me.Width - 100, 5)
-            e.Graphics.DrawRectangle(New Pen(borderColor), 0, 0, Me.Width - 1, Me.Height - 1)
+            Using borderBrush As New SolidBrush(borderColor), borderPen As New Pen(borderColor)
+                e.Graphics.FillRectangle(borderBrush, 50, 4, Me.Width - 100, 5)
+                e.Graphics.DrawRectangle(borderPen, 0, 0, Me.Width - 1, Me.Height - 1)
+            End Using
         Catch ex As Exception
         End Try
     End Sub
