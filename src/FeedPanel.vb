@@ -788,27 +788,29 @@ Public Class FeedPanel
             oSettings.DtdProcessing = System.Xml.DtdProcessing.Ignore
             oSettings.MaxCharactersFromEntities = 65536   'エンティティから展開する最大文字数
             Dim vWorkVrMain_Vr_RssPsr As System.Xml.XmlReader = Nothing
+            Dim strTempFile As String = ""
             Try
                 vWorkVrMain_Vr_RssPsr = System.Xml.XmlReader.Create(CStr(e.Argument), oSettings)
             Catch ex As Exception        '直接読み込めない場合
                 System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls11 Or System.Net.SecurityProtocolType.Tls12
-                Dim Client As System.Net.WebClient = New System.Net.WebClient()
-                Client.Headers("Accept") = "application/x-ms-application, image/jpeg, application/xaml+xml, image/gif, image/pjpeg, application/x-ms-xbap, application/x-shockwave-flash, application/vnd.ms-excel, application/vnd.ms-powerpoint, application/msword, */*"
-                Client.Headers("User-Agent") = "Mozilla/4.0 (compatible; MSIE 8.0; Windows NT 6.1; WOW64; Trident/4.0; SLCC2; .NET CLR 2.0.50727; .NET CLR 3.5.30729; .NET CLR 3.0.30729; Media Center PC 6.0; MDDC)"
-                '開く
-                Dim Data As System.IO.Stream = Client.OpenRead(CStr(e.Argument))
-                Dim Reader As System.IO.StreamReader = New System.IO.StreamReader(Data, System.Text.Encoding.GetEncoding("UTF-8"))    'UTF-8
-                Dim strDate As String = Reader.ReadToEnd()
-                '閉じる
-                Reader.Close()
-                Data.Close()
-                Client.Dispose()
+                Dim strDate As String
+                Using Client As System.Net.WebClient = New System.Net.WebClient()
+                    Client.Headers("Accept") = "application/x-ms-application, image/jpeg, application/xaml+xml, image/gif, image/pjpeg, application/x-ms-xbap, application/x-shockwave-flash, application/vnd.ms-excel, application/vnd.ms-powerpoint, application/msword, */*"
+                    Client.Headers("User-Agent") = "Mozilla/4.0 (compatible; MSIE 8.0; Windows NT 6.1; WOW64; Trident/4.0; SLCC2; .NET CLR 2.0.50727; .NET CLR 3.5.30729; .NET CLR 3.0.30729; Media Center PC 6.0; MDDC)"
+                    '開く
+                    Using Data As System.IO.Stream = Client.OpenRead(CStr(e.Argument))
+                        Dim Reader As System.IO.StreamReader = New System.IO.StreamReader(Data, System.Text.Encoding.GetEncoding("UTF-8"))    'UTF-8
+                        strDate = Reader.ReadToEnd()
+                        '閉じる
+                        Reader.Close()
+                    End Using
+                End Using
 
                 strDate = strDate.Replace(Chr(&H8), " "c)  '制御文字を空白に置換
                 strDate = strDate.Replace(Chr(&H1C), " "c)  '制御文字を空白に置換
 
                 '一旦テンポラリに書き出しを行う
-                Dim strTempFile As String = System.IO.Path.GetTempFileName()
+                strTempFile = System.IO.Path.GetTempFileName()
                 Dim sw As New StreamWriter(strTempFile, False, System.Text.Encoding.GetEncoding("UTF-8"))
                 sw.Write(strDate)
                 '閉じる
@@ -816,13 +818,6 @@ Public Class FeedPanel
 
                 'テンポラリを読み込み
                 vWorkVrMain_Vr_RssPsr = System.Xml.XmlReader.Create(strTempFile, oSettings)           '再度試す
-
-                Try
-                    'テンポラリファイルを削除
-                    System.IO.File.Delete(strTempFile)
-                Catch ex1 As Exception
-
-                End Try
             End Try
             With vWorkVrMain_Vr_RssPsr
                 Dim blnIsAlreadyNewsSearch As Boolean = False
@@ -925,9 +920,19 @@ Public Class FeedPanel
                 Catch ex As Exception
                     Throw ex
                 Finally
+                    ' The reader, and with it the response or the temporary file, is closed also
+                    ' when the feed can't be read; the temporary file goes only once it is closed.
+                    .Close()
+                    If strTempFile <> "" Then
+                        Try
+                            'テンポラリファイルを削除
+                            System.IO.File.Delete(strTempFile)
+                        Catch ex1 As Exception
+
+                        End Try
+                    End If
                 End Try
             End With
-            vWorkVrMain_Vr_RssPsr.Close()
             vWorkVrMain_Vr_RssPsr = Nothing
         Catch ex As Exception
             _session.Language = ex.Message
@@ -1128,7 +1133,8 @@ Public Class FeedPanel
 
         Call EnablePicture()        '各コントロールを有効にする
         RaiseEvent FetchCompleted(Me)
-        If Me._session.Options.MaxItems <> 0 Then    '自動取得しない場合は発動させない
+        ' A panel deleted while its fetch ran is not started again.
+        If Me._session.Options.MaxItems <> 0 AndAlso Not Me.IsDisposed Then    '自動取得しない場合は発動させない
             Me.timGet.Interval = 60000         '一分後に再度有効化する
             Me.timGet.Enabled = True           'タイマースタート
         End If
@@ -1188,7 +1194,7 @@ Public Class FeedPanel
                 Else
                     strToku = strTitle.Substring(0, intSpaceTop)
                 End If
-                If strTitle.Length < intZeroTop Then
+                If strTitle.Length > intZeroTop Then
                     strSuji = strTitle.Substring(intSpaceTop, intZeroTop - intSpaceTop + 1)
                     If strSuji.Length < 10 Then   '32ビットで表せる
                         strZero = CInt(strSuji).ToString(New String("0"c, 0))
