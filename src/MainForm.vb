@@ -793,7 +793,7 @@ Partial Public Class MainForm
         Try
             ' The bundled updater is written to the temp folder, replacing any earlier copy, and
             ' started with the current executable path.
-            Dim upgradeData As Byte() = SuperFeedReader.Properties.LocalizedResources.UpgradeData
+            Dim upgradeData As Byte() = My.Resources.UpgradeData
             Dim tempPath As String = System.IO.Path.GetTempPath()
             If tempPath.Substring(tempPath.Length - 1) <> "\" Then
                 tempPath = tempPath & "\"

@@ -3,15 +3,15 @@ Option Explicit On
 
 
 Imports Dialogs
-Namespace Global.HostServices
+Namespace My
     
     <Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute(),  _
      Global.System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.VisualStudio.Editors.SettingsDesigner.SettingsSingleFileGenerator", "11.0.0.0"),  _
      Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
-    Friend NotInheritable Class AppSettings
+    Friend NotInheritable Class MySettings
         Inherits Global.System.Configuration.ApplicationSettingsBase
         
-        Private Shared defaultInstance As AppSettings = CType(Global.System.Configuration.ApplicationSettingsBase.Synchronized(New AppSettings()),AppSettings)
+        Private Shared defaultInstance As MySettings = CType(Global.System.Configuration.ApplicationSettingsBase.Synchronized(New MySettings()),MySettings)
         
 #Region "My.Settings Auto-Save Functionality"
     Private Shared addedHandler As Boolean
@@ -21,12 +21,12 @@ Namespace Global.HostServices
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)> _
     Private Shared Sub AutoSaveSettings(ByVal sender As Global.System.Object, ByVal e As Global.System.EventArgs)
         If My.Application.SaveMySettingsOnExit Then
-            SettingsProvider.Settings.Save()
+            My.Settings.Save()
         End If
     End Sub
 #End Region
         
-        Public Shared ReadOnly Property [Default]() As AppSettings
+        Public Shared ReadOnly Property [Default]() As MySettings
             Get
                 
                If Not addedHandler Then
@@ -43,17 +43,17 @@ Namespace Global.HostServices
     End Class
 End Namespace
 
-Namespace Global.HostServices
+Namespace My
     
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute(),  _
      Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
      Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute()>  _
-    Friend Module SettingsProvider
+    Friend Module MySettingsProperty
         
         <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")>  _
-        Friend ReadOnly Property Settings() As AppSettings
+        Friend ReadOnly Property Settings() As Global.Dialogs.My.MySettings
             Get
-                Return AppSettings.Default
+                Return Global.Dialogs.My.MySettings.Default
             End Get
         End Property
     End Module

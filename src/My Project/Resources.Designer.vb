@@ -4,7 +4,7 @@ Option Explicit On
 Imports Dialogs
 Imports System
 
-Namespace Global.SuperFeedReader.Properties
+Namespace My.Resources
     
     '''<summary>
     '''  A strongly-typed resource class, for looking up localized strings, etc.
@@ -13,7 +13,7 @@ Namespace Global.SuperFeedReader.Properties
      Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
      Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute(),  _
      Global.Microsoft.VisualBasic.HideModuleNameAttribute()>  _
-    Friend Module LocalizedResources
+    Friend Module Resources
         
         Private resourceMan As Global.System.Resources.ResourceManager
         
@@ -23,10 +23,10 @@ Namespace Global.SuperFeedReader.Properties
         '''  Returns the cached ResourceManager instance used by this class.
         '''</summary>
         <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Friend ReadOnly Property Manager() As Global.System.Resources.ResourceManager
+        Friend ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
             Get
                 If Object.ReferenceEquals(resourceMan, Nothing) Then
-                    Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager("SuperFeedReader.Resources", GetType(LocalizedResources).Assembly)
+                    Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager("SuperFeedReader.Resources", GetType(Resources).Assembly)
                     resourceMan = temp
                 End If
                 Return resourceMan
@@ -52,7 +52,7 @@ Namespace Global.SuperFeedReader.Properties
         '''</summary>
         Friend ReadOnly Property UpgradeData() As Byte()
             Get
-                Dim obj As Object = Manager.GetObject("upgrade", resourceCulture)
+                Dim obj As Object = ResourceManager.GetObject("upgrade", resourceCulture)
                 Return CType(obj,Byte())
             End Get
         End Property
