@@ -6,7 +6,7 @@ Friend Module AppGlobals
     ''' </summary>
     Friend FeedInfo As FeedInfo2
     Friend ActiveTheme As DisplaySettings
-    Friend IsInitialized As Boolean
+    Friend IsDialogOpen As Boolean
     ''' <summary>
     ''' Longer tooltip URLs are cut to 97 characters plus "...", so at most 100 characters are
     ''' shown.
@@ -22,61 +22,61 @@ Friend Module AppGlobals
     Friend Const MaxLinkLength As Integer = 150
 
     Friend Structure FeedInfo2
-        Friend Name As String
-        Friend Scale As Single
-        Friend Path As String
-        Friend Tag As String
-        Friend Note As String
-        Friend Limit As Integer
-        Friend Label As String
-        Friend IsEnabled As Boolean
+        Friend InfoSuccess As String
+        Friend StopVer As Single
+        Friend StopMsg As String
+        Friend InfoMsg As String
+        Friend InfoWebUrl As String
+        Friend InfoWebHeight As Integer
+        Friend UpgradePath As String
+        Friend UpgradeIsZip As Boolean
 
         ''' <summary>
-        ''' Only Scale and Path come from the caller; strings start empty rather than Nothing,
-        ''' Limit is 50 and IsEnabled is False.
+        ''' Only StopVer and StopMsg come from the caller; strings start empty rather than
+        ''' Nothing, InfoWebHeight is 50 and UpgradeIsZip is False.
         ''' </summary>
-        Public Sub New(ByVal iScale As Single, ByVal iPath As String)
-            Name = ""
-            Scale = iScale
-            Path = iPath
-            Tag = ""
-            Note = ""
-            Limit = 50
-            Label = ""
-            IsEnabled = False
+        Public Sub New(ByVal iStopVer As Single, ByVal iStopMsg As String)
+            InfoSuccess = ""
+            StopVer = iStopVer
+            StopMsg = iStopMsg
+            InfoMsg = ""
+            InfoWebUrl = ""
+            InfoWebHeight = 50
+            UpgradePath = ""
+            UpgradeIsZip = False
         End Sub
     End Structure
 
     Friend Structure ReaderOptions
-        Friend ShowImages As Boolean
-        Friend Host As String
-        Friend Route As String
-        Friend MaxItems As Integer
-        Friend RefreshMinutes As Integer
-        Friend Proxy As String
-        Friend UseProxy As Boolean
-        Friend ShowDescription As Boolean
-        Friend FontName As String
-        Friend CompactMode As Boolean
-        Friend SortDescending As Boolean
+        Friend IsTitleFixed As Boolean
+        Friend FixedTitle As String
+        Friend Url As String
+        Friend UpdateInterval As Integer
+        Friend MaxCount As Integer
+        Friend BoldWords As String
+        Friend OnlyBold As Boolean
+        Friend OnlyBoldFormatIsNormal As Boolean
+        Friend HideWords As String
+        Friend WordWrap As Boolean
+        Friend NoCache As Boolean
     End Structure
 
     Friend Structure LastUpdate
-        Friend Checked As DateTime
+        Friend ReadUntil As DateTime
     End Structure
 
     Friend Structure ItemFilter
-        Friend Start As DateTime
-        Friend [End] As DateTime
-        Friend Query As String
-        Friend Count As Integer
-        Friend IsRead As Boolean
-        Friend Flagged As Boolean
+        Friend LastFetch As DateTime
+        Friend NewestPublished As DateTime
+        Friend ErrorMessage As String
+        Friend ErrorCount As Integer
+        Friend FetchNow As Boolean
+        Friend KeepRetrying As Boolean
     End Structure
 
     Friend Structure LoginInfo
-        Friend UserName As String
-        Friend Password As String
+        Friend Title As String
+        Friend Link As String
     End Structure
 
     Friend Structure ArticleRecord
@@ -93,16 +93,16 @@ Friend Module AppGlobals
     Friend Structure FeedDocument
         Friend Options As ReaderOptions
         Friend LastChecked As LastUpdate
-        Friend Range As ItemFilter
-        Friend Credentials As LoginInfo
+        Friend Status As ItemFilter
+        Friend Channel As LoginInfo
         Friend Items As ArticleRecord()
         Friend OldItems As ArticleRecord()
-        Friend ProxyCredentials As LoginInfo
-        Friend Deleted As ArticleRecord()
-        Friend Language As String
-        Friend IsDirty As Boolean
-        Friend Unread As ArticleRecord()
-        Friend Archive As ArticleRecord()
+        Friend FetchedChannel As LoginInfo
+        Friend Fetched As ArticleRecord()
+        Friend FetchError As String
+        Friend NoDateNoticeShown As Boolean
+        Friend ReadItems As ArticleRecord()
+        Friend LastFetched As ArticleRecord()
     End Structure
 
 End Module

@@ -79,7 +79,7 @@ Public Class FeedPanel
     '*****************************************************
     Friend ReadOnly Property FeedUrl() As String
         Get
-            Return _session.Options.Route
+            Return _session.Options.Url
         End Get
     End Property
 
@@ -88,13 +88,13 @@ Public Class FeedPanel
     '*****************************************************
     Private ReadOnly Property strFeedName_Es() As String
         Get
-            If _session.Options.ShowImages Then
-                Return _session.Options.Host
+            If _session.Options.IsTitleFixed Then
+                Return _session.Options.FixedTitle
             End If
-            If _session.Credentials.UserName = "" Then
-                Return _session.Options.Route
+            If _session.Channel.Title = "" Then
+                Return _session.Options.Url
             End If
-            Return _session.Credentials.UserName
+            Return _session.Channel.Title
         End Get
     End Property
 
@@ -107,7 +107,7 @@ Public Class FeedPanel
 
         If GetStart Then                '新規読み込み時
             Call CalcHeight()            'コントロールの高さを計算
-            Me._session.Range.Start = Date.MinValue '最終取得日時-未取得である旨を表す
+            Me._session.Status.LastFetch = Date.MinValue '最終取得日時-未取得である旨を表す
             Me.timGet.Interval = 1      'すぐに開始
             Me.timGet.Enabled = True    'タイマースタート
         Else
@@ -125,7 +125,7 @@ Public Class FeedPanel
         'フィード情報の取得前処理
         Dim blnCancel As Boolean = False        'この取得をキャンセルする場合、Trueにできます
         Dim strWork As String
-        RaiseEvent BeforeFetch(Me, _session.Options.Route, blnCancel)
+        RaiseEvent BeforeFetch(Me, _session.Options.Url, blnCancel)
 
         If blnCancel Then
             Me.timGet.Interval = 3000                 '3秒後に再チェック
@@ -134,11 +134,11 @@ Public Class FeedPanel
         End If
 
         '処理続行
-        Me._session.Range.IsRead = False
+        Me._session.Status.FetchNow = False
         Me._session.OldItems = Me._session.Items          '取得前の表示中記事を保持
-        strWork = _session.Options.Route
+        strWork = _session.Options.Url
         '取得URL=キャッシュなし
-        If _session.Options.SortDescending Then
+        If _session.Options.NoCache Then
             strWork = strWork & IIf(strWork.IndexOf("?") = -1, "?", "&").ToString & "DummyForNocache=" & Now.ToString("yyyyMMddhhmmss")
         End If
 
@@ -176,7 +176,7 @@ Public Class FeedPanel
         arrEntries(intIndex) = New FeedItemControl()    '一つの項目
         With arrEntries(intIndex)
             .Name = intIndex.ToString                       '識別名(任意)
-            .SetItem(strTitle, strUrl, dtmPostDate, _session.Options.CompactMode, blnIsDanger, blnDummy)   '取得した情報を格納
+            .SetItem(strTitle, strUrl, dtmPostDate, _session.Options.WordWrap, blnIsDanger, blnDummy)   '取得した情報を格納
             .Left = 0                                       'コントロール位置:左
             .Width = Width                                  'コントロール幅:親の幅
             If (intIndex = 0) Then
@@ -204,40 +204,40 @@ Public Class FeedPanel
         Dim blnGet As Boolean = False   '取得を行うか否かのフラグ
 
         '既定の時間より経過している場合
-        If (Now - _session.Range.Start).TotalMinutes >= _session.Options.MaxItems Then
+        If (Now - _session.Status.LastFetch).TotalMinutes >= _session.Options.UpdateInterval Then
             blnGet = True               '取得を行う
         End If
 
         '条件:すぐに取得が必要な場合
-        If _session.Range.IsRead Then
+        If _session.Status.FetchNow Then
             blnGet = True                         '取得を行う
         End If
 
         'エラー状態の場合
-        If _session.Range.Query <> "" And Me._session.Range.Flagged = False Then
-            _session.Range.Count += 1         'リトライ数を加算
-            If _session.Range.Count <= 3 Then '3回まではリトライ
+        If _session.Status.ErrorMessage <> "" And Me._session.Status.KeepRetrying = False Then
+            _session.Status.ErrorCount += 1         'リトライ数を加算
+            If _session.Status.ErrorCount <= 3 Then '3回まではリトライ
                 blnGet = True       '取得を行う
             Else
                 '条件:削除できない項目の場合
                 If Me.DeleteMenuItem.Enabled = False Then
-                    Me._session.Range.Flagged = False
+                    Me._session.Status.KeepRetrying = False
                     RaiseEvent [Error](Me, Me.strFeedName_Es & "を取得できません。")
                 ElseIf Messages.ShowMessage("フィードの読み込みができません。" & Chr(13) & Chr(10) & "このフィードを削除しますか？" & Chr(13) & Chr(10) & Chr(13) & Chr(10) & Me.strFeedName_Es, MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo, My.Application.Info.Title, 30) = MsgBoxResult.Yes Then
-                    Me._session.Range.Flagged = False
+                    Me._session.Status.KeepRetrying = False
                     RaiseEvent Delete(Me, e)               'この項目を削除する(その旨を呼び出し元に伝える)
                 Else
-                    Me._session.Range.Flagged = True
+                    Me._session.Status.KeepRetrying = True
                 End If
 
                 '条件:リトライを続行する
-                If _session.Range.Flagged = True Then
-                    _session.Range.Count = 0       'エラーカウントを初期化
+                If _session.Status.KeepRetrying = True Then
+                    _session.Status.ErrorCount = 0       'エラーカウントを初期化
                     blnGet = True       '取得を行う
                 End If
             End If
         Else
-            _session.Range.Count = 0       'エラーカウントを初期化
+            _session.Status.ErrorCount = 0       'エラーカウントを初期化
         End If
 
         '取得を行う
@@ -261,13 +261,13 @@ Public Class FeedPanel
     '最後に取得した記事の配信日時までを既読にして再取得する
     '*****************************************************
     Private Sub picKidoku_Click()
-        Me._session.LastChecked.Checked = _session.Range.[End]
+        Me._session.LastChecked.ReadUntil = _session.Status.NewestPublished
 
         'お知らせ
-        If Me._session.IsDirty = False Then   '一回だけチェック
+        If Me._session.NoDateNoticeShown = False Then   '一回だけチェック
             Dim blnAlertDisp As Boolean = False     '表示を行うか
             '記事の配信日時がないか-OR-記事の配信日時＝記事の取得日時
-            If _session.Range.[End] = Date.MinValue Then
+            If _session.Status.NewestPublished = Date.MinValue Then
                 blnAlertDisp = True
             Else
                 Dim blnNotAllOkCase As Boolean = False
@@ -286,11 +286,11 @@ Public Class FeedPanel
                 Messages.ShowMessage("このフィードは、記事の配信日時がないか、または 記事の配信日時＝記事の取得日時 となっている可能性があります" & Chr(13) & Chr(10) & "この場合、日時情報を元に既読状態を判定できないため、取得済み記事のタイトルとURLとの比較から既読状態を判定します。" & Chr(13) & Chr(10) & _
                 "日時情報による既読化と異なり、取得済み記事との比較による既読化は、アプリケーションの再起動ごとにリセットされます。" & Chr(13) & Chr(10) & _
                 "OKを押すと、処理を継続します。", MsgBoxStyle.Information, My.Application.Info.Title, 0)
-                _session.IsDirty = True
+                _session.NoDateNoticeShown = True
             End If
         End If
 
-        Me._session.Unread = _session.Archive       '比較用に前回の取得記事を設定
+        Me._session.ReadItems = _session.LastFetched       '比較用に前回の取得記事を設定
         Call StartFetch()              '取得実行
     End Sub
 
@@ -299,9 +299,9 @@ Public Class FeedPanel
     '*****************************************************
     Private Sub picReset_Click()
         '初期化
-        Me._session.LastChecked.Checked = Date.MinValue
-        Me._session.Unread = New AppGlobals.ArticleRecord() {}
-        Me._session.Archive = New AppGlobals.ArticleRecord() {}
+        Me._session.LastChecked.ReadUntil = Date.MinValue
+        Me._session.ReadItems = New AppGlobals.ArticleRecord() {}
+        Me._session.LastFetched = New AppGlobals.ArticleRecord() {}
 
         Call StartFetch()      '取得実行
     End Sub
@@ -403,12 +403,12 @@ Public Class FeedPanel
     Private Sub lblTitle_MouseDown_Home(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblTitle.MouseDown
         If e.Button = System.Windows.Forms.MouseButtons.Left Then '左クリック時実行
             Try
-                Dim strUrl As String = _session.Options.Route            'フィードページ
+                Dim strUrl As String = _session.Options.Url            'フィードページ
                 Dim uriLink As Uri = Nothing
-                If _session.Credentials.Password <> "" AndAlso _
-                   Uri.TryCreate(_session.Credentials.Password, UriKind.Absolute, uriLink) AndAlso _
+                If _session.Channel.Link <> "" AndAlso _
+                   Uri.TryCreate(_session.Channel.Link, UriKind.Absolute, uriLink) AndAlso _
                    (uriLink.Scheme = Uri.UriSchemeHttp OrElse uriLink.Scheme = Uri.UriSchemeHttps) Then
-                    strUrl = _session.Credentials.Password
+                    strUrl = _session.Channel.Link
                 End If
                 Process.Start(strUrl)
             Catch ex As Exception
@@ -483,9 +483,9 @@ Public Class FeedPanel
     Private Function CheckDanger(ByVal title As String) As Boolean
         Dim blnDanger As Boolean = False
         '要素がある場合
-        If _session.Options.Proxy <> "" Then
-            If _session.Options.UseProxy = False OrElse _session.Options.ShowDescription = False Then
-                Dim strSplit() As String = _session.Options.Proxy.Split(vbTab.ToCharArray)
+        If _session.Options.BoldWords <> "" Then
+            If _session.Options.OnlyBold = False OrElse _session.Options.OnlyBoldFormatIsNormal = False Then
+                Dim strSplit() As String = _session.Options.BoldWords.Split(vbTab.ToCharArray)
                 For Each strWord As String In strSplit
                     If strWord <> "" AndAlso title.IndexOf(strWord) <> -1 Then
                         blnDanger = True         '危険なものであることを表す
@@ -510,7 +510,7 @@ Public Class FeedPanel
                 With arrEntries(i)
                     Dim blnIsDanger As Boolean = False
                     blnIsDanger = CheckDanger(.GetItemText())
-                    .SetState(_session.Options.CompactMode, blnIsDanger, False)
+                    .SetState(_session.Options.WordWrap, blnIsDanger, False)
                     If i = 0 Then
                         If arrEntries.Length = 1 And _session.Items.Length = 0 Then
                             .Top = TitleHeight - AppGlobals.ActiveTheme.TitleTopAndBottomMargin '枠を一つ分込みのより小さい値にする
@@ -536,10 +536,10 @@ Public Class FeedPanel
     '*****************************************************
     Private Sub ShowTitle()
         Dim strTitle As String = ""
-        If _session.Options.ShowImages = True Then
-            strTitle = _session.Options.Host
+        If _session.Options.IsTitleFixed = True Then
+            strTitle = _session.Options.FixedTitle
         Else
-            strTitle = _session.Credentials.UserName
+            strTitle = _session.Channel.Title
         End If
         If strTitle = "" Then
             strTitle = "無名のフィード"
@@ -555,13 +555,13 @@ Public Class FeedPanel
             Dim strFeedUrl As String
             Dim strLinkUrl As String
             Dim strSubTitle As String = ""
-            If _session.Range.Start = Date.MinValue Then
+            If _session.Status.LastFetch = Date.MinValue Then
                 strSubTitle = "なし（未取得）"
             Else
-                strSubTitle = _session.Range.Start.ToString("yyyy/MM/dd(ddd) HH:mm:ss")
+                strSubTitle = _session.Status.LastFetch.ToString("yyyy/MM/dd(ddd) HH:mm:ss")
             End If
-            strFeedUrl = _session.Options.Route         'フィードのURL
-            strLinkUrl = _session.Credentials.Password   'リンクのURL
+            strFeedUrl = _session.Options.Url         'フィードのURL
+            strLinkUrl = _session.Channel.Link   'リンクのURL
             If strFeedUrl.IndexOf(AppGlobals.AmazonRedirectUrl) <> -1 Then
                 strFeedUrl = "<amazoncgi>" & strFeedUrl.Substring(strFeedUrl.IndexOf("?") + 1)
             End If
@@ -605,13 +605,13 @@ Public Class FeedPanel
 
         Try
             '条件:取得時にエラーが発生した場合
-            If _session.Range.Query <> "" Then
-                Call SetEntriesDisableFrist(0, _session.Range.Query, "", _session.Range.Start, True)     'エラーメッセージ
+            If _session.Status.ErrorMessage <> "" Then
+                Call SetEntriesDisableFrist(0, _session.Status.ErrorMessage, "", _session.Status.LastFetch, True)     'エラーメッセージ
                 Exit Try
             End If
 
             If _session.Items.Length = 0 Then                                    '表示する記事なし
-                Call SetEntriesDisableFrist(0, Now.ToString("yyyy/MM/dd(ddd) HH:mm:ss") & "以降のデータなし", "", _session.Range.Start, True)
+                Call SetEntriesDisableFrist(0, Now.ToString("yyyy/MM/dd(ddd) HH:mm:ss") & "以降のデータなし", "", _session.Status.LastFetch, True)
             Else                                                            '表示する記事あり
                 For i As Integer = 0 To _session.Items.Length - 1
                     Call SetEntriesDisableFrist(i, _session.Items(i).Title, _session.Items(i).Link, _session.Items(i).Published, False)
@@ -630,7 +630,7 @@ Public Class FeedPanel
     Private Sub EnablePicture()
         Me.picTitle.Enabled = True          'タイトル左メニューアイコンを有効にする
         Me.lblTitle.Enabled = True          'タイトル名を表すラベルを有効にする
-        Me.picKidoku.Enabled = (_session.Range.Query = "" And _session.Items.Length <> 0)        '既読用タイトルメニューアイコンを有効にする
+        Me.picKidoku.Enabled = (_session.Status.ErrorMessage = "" And _session.Items.Length <> 0)        '既読用タイトルメニューアイコンを有効にする
         Me.picReset.Enabled = True          '既読リセット用タイトルメニューアイコンを有効にする
         Me.picTitle.Image = Me.imlTitle.Images("Normal")    'タイトル左メニューアイコンの画像を設定
         Me.picKidoku.Image = Me.imlKidoku.Images(IIf(Me.picKidoku.Enabled, "Normal", "Disabled").ToString)    '既読用タイトルメニューアイコンの画像を設定
@@ -743,10 +743,10 @@ Public Class FeedPanel
     '*****************************************************
     Private Sub bgwGet_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bgwGet.DoWork
         '初期化
-        _session.ProxyCredentials.UserName = ""
-        _session.ProxyCredentials.Password = ""
-        _session.Deleted = New AppGlobals.ArticleRecord() {}
-        _session.Language = ""
+        _session.FetchedChannel.Title = ""
+        _session.FetchedChannel.Link = ""
+        _session.Fetched = New AppGlobals.ArticleRecord() {}
+        _session.FetchError = ""
 
         Dim strUrl As String = ""
 
@@ -831,27 +831,27 @@ Public Class FeedPanel
                             Case System.Xml.XmlNodeType.Element         '開始タグ
                                 Select Case .LocalName.ToUpper
                                     Case "infoSuccess".ToUpper
-                                        AppGlobals.FeedInfo.Name = .ReadString()
+                                        AppGlobals.FeedInfo.InfoSuccess = .ReadString()
                                     Case "stopVer".ToUpper
-                                        AppGlobals.FeedInfo.Scale = CSng(.ReadString())                     '廃止予定バージョン
+                                        AppGlobals.FeedInfo.StopVer = CSng(.ReadString())                     '廃止予定バージョン
                                     Case "stopMsg".ToUpper
-                                        AppGlobals.FeedInfo.Path = .ReadString()                     'メッセージ
+                                        AppGlobals.FeedInfo.StopMsg = .ReadString()                     'メッセージ
                                     Case "infoMsg".ToUpper
-                                        AppGlobals.FeedInfo.Tag = .ReadString()                     'メッセージ
+                                        AppGlobals.FeedInfo.InfoMsg = .ReadString()                     'メッセージ
                                     Case "infoWebUrl".ToUpper
-                                        AppGlobals.FeedInfo.Note = .ReadString()                    'お知らせページのURL
+                                        AppGlobals.FeedInfo.InfoWebUrl = .ReadString()                    'お知らせページのURL
                                     Case "infoWebHeight".ToUpper
-                                        AppGlobals.FeedInfo.Limit = CInt(.ReadString())                    'お知らせページの閲覧画面の高さ
+                                        AppGlobals.FeedInfo.InfoWebHeight = CInt(.ReadString())                    'お知らせページの閲覧画面の高さ
                                     Case "upgradePath".ToUpper
-                                        AppGlobals.FeedInfo.Label = .ReadString()                   'アップグレードのパス
+                                        AppGlobals.FeedInfo.UpgradePath = .ReadString()                   'アップグレードのパス
                                     Case "upgradeIsZip".ToUpper
-                                        AppGlobals.FeedInfo.IsEnabled = CInt(.ReadString()) = 1
+                                        AppGlobals.FeedInfo.UpgradeIsZip = CInt(.ReadString()) = 1
                                     Case "item".ToUpper, "entry".ToUpper    'rss2.0,atom1.0
                                         If blnIsAlreadyNewsSearch = False Then
                                             'フィード自体の情報の取得を終了
                                             blnIsAlreadyNewsSearch = True
-                                            _session.ProxyCredentials.UserName = strParseTitle
-                                            _session.ProxyCredentials.Password = strParseUrl
+                                            _session.FetchedChannel.Title = strParseTitle
+                                            _session.FetchedChannel.Link = strParseUrl
                                             strParseTitle = ""
                                             strParseUrl = ""
                                             dtmParseDate = Date.MinValue
@@ -885,17 +885,17 @@ Public Class FeedPanel
                                 strTagName = .LocalName.ToUpper
                                 Select Case strTagName
                                     Case "item".ToUpper, "entry".ToUpper
-                                        If _session.Deleted.Length = 0 Then
-                                            ReDim _session.Deleted(0)
+                                        If _session.Fetched.Length = 0 Then
+                                            ReDim _session.Fetched(0)
                                         Else
-                                            ReDim Preserve _session.Deleted(_session.Deleted.Length)
+                                            ReDim Preserve _session.Fetched(_session.Fetched.Length)
                                         End If
 
-                                        With _session.Deleted(_session.Deleted.Length - 1)
+                                        With _session.Fetched(_session.Fetched.Length - 1)
                                             .Title = strParseTitle
                                             '絶対パスである場合調節する
                                             If strParseUrl.IndexOf("/"c) = 0 Then
-                                                .Link = _session.Options.Route.Substring(0, _session.Options.Route.IndexOf("/"c, 8)) & strParseUrl
+                                                .Link = _session.Options.Url.Substring(0, _session.Options.Url.IndexOf("/"c, 8)) & strParseUrl
                                             Else
                                                 .Link = strParseUrl
                                             End If
@@ -913,9 +913,9 @@ Public Class FeedPanel
                     Loop
 
                     '記事がない場合
-                    If blnIsAlreadyNewsSearch = False And _session.Deleted.Length = 0 Then
-                        _session.ProxyCredentials.UserName = strParseTitle
-                        _session.ProxyCredentials.Password = strParseUrl
+                    If blnIsAlreadyNewsSearch = False And _session.Fetched.Length = 0 Then
+                        _session.FetchedChannel.Title = strParseTitle
+                        _session.FetchedChannel.Link = strParseUrl
                     End If
                 Catch ex As Exception
                     Throw ex
@@ -935,7 +935,7 @@ Public Class FeedPanel
             End With
             vWorkVrMain_Vr_RssPsr = Nothing
         Catch ex As Exception
-            _session.Language = ex.Message
+            _session.FetchError = ex.Message
         End Try
     End Sub
 
@@ -976,14 +976,14 @@ Public Class FeedPanel
     '*****************************************************
     Private Function ChkDisp(ByVal strTitle As String, ByVal strUrl As String, ByVal dtmPostDate As Date) As Boolean
         Dim blnFilteredCase As Boolean = False
-        If dtmPostDate <= _session.LastChecked.Checked Then        '日付が新しくない
+        If dtmPostDate <= _session.LastChecked.ReadUntil Then        '日付が新しくない
             blnFilteredCase = True
         End If
 
         '条件:既読化した記事の一覧に含まれている
         If blnFilteredCase = False Then
-            For i As Integer = 0 To _session.Unread.Length - 1
-                If _session.Unread(i).Title = strTitle And _session.Unread(i).Link = strUrl Then
+            For i As Integer = 0 To _session.ReadItems.Length - 1
+                If _session.ReadItems(i).Title = strTitle And _session.ReadItems(i).Link = strUrl Then
                     blnFilteredCase = True
                     Exit For
                 End If
@@ -1001,31 +1001,31 @@ Public Class FeedPanel
         Try
             'お知らせ
             If DeleteMenuItem.Enabled = False Then
-                If AppGlobals.FeedInfo.Name = "" Then
+                If AppGlobals.FeedInfo.InfoSuccess = "" Then
                     RaiseEvent [Error](Me, "お知らせサーバーにアクセスできません。")
                     Exit Sub
                 End If
-                If AppGlobals.FeedInfo.Scale >= CSng(My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor.ToString("00")) Then
-                    RaiseEvent [Error](Me, AppGlobals.FeedInfo.Path)
+                If AppGlobals.FeedInfo.StopVer >= CSng(My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor.ToString("00")) Then
+                    RaiseEvent [Error](Me, AppGlobals.FeedInfo.StopMsg)
                     Exit Sub
                 End If
 
                 '条件:アップグレードのパスがある場合は、処理を呼び出し元に渡す
-                If AppGlobals.FeedInfo.Label <> "" Then
+                If AppGlobals.FeedInfo.UpgradePath <> "" Then
                     If Messages.ShowMessage("最新版がリリースされています。" & Chr(13) & Chr(10) & "今すぐアップグレードしますか？", MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title, 0) = MsgBoxResult.Yes Then
-                        RaiseEvent UpgradeAvailable(AppGlobals.FeedInfo.Label, AppGlobals.FeedInfo.IsEnabled)  'アップグレードを開始する指示
+                        RaiseEvent UpgradeAvailable(AppGlobals.FeedInfo.UpgradePath, AppGlobals.FeedInfo.UpgradeIsZip)  'アップグレードを開始する指示
                         Exit Sub
                     End If
                 End If
 
                 '条件:お知らせが存在する
-                If AppGlobals.FeedInfo.Tag <> "" Then
-                    Messages.ShowMessage(AppGlobals.FeedInfo.Tag, MsgBoxStyle.Information, My.Application.Info.Title, 0)
+                If AppGlobals.FeedInfo.InfoMsg <> "" Then
+                    Messages.ShowMessage(AppGlobals.FeedInfo.InfoMsg, MsgBoxStyle.Information, My.Application.Info.Title, 0)
                 End If
 
                 '条件:お知らせページが存在する
-                If AppGlobals.FeedInfo.Note <> "" Then
-                    RaiseEvent InfoWeb(AppGlobals.FeedInfo.Note, AppGlobals.FeedInfo.Limit)      'お知らせページを開く指示
+                If AppGlobals.FeedInfo.InfoWebUrl <> "" Then
+                    RaiseEvent InfoWeb(AppGlobals.FeedInfo.InfoWebUrl, AppGlobals.FeedInfo.InfoWebHeight)      'お知らせページを開く指示
                 End If
             End If
 
@@ -1034,18 +1034,18 @@ Public Class FeedPanel
                 blnIsFirstGet = False               '終了
             End If
 
-            _session.Range.[End] = Date.MinValue
+            _session.Status.NewestPublished = Date.MinValue
             _session.Items = Nothing
             _session.Items = New AppGlobals.ArticleRecord() {}
             dtmSet = Now()
-            _session.Range.Start = dtmSet                   '最後に取得を試みた時間
-            _session.Range.Query = _session.Language         'エラーメッセージ
+            _session.Status.LastFetch = dtmSet                   '最後に取得を試みた時間
+            _session.Status.ErrorMessage = _session.FetchError         'エラーメッセージ
             '条件:エラーがない場合
-            If _session.Language = "" Then
-                _session.Archive = _session.Deleted
-                _session.Credentials.UserName = _session.ProxyCredentials.UserName
-                _session.Credentials.Password = _session.ProxyCredentials.Password
-                Array.Sort(_session.Deleted, New EntryComparer())
+            If _session.FetchError = "" Then
+                _session.LastFetched = _session.Fetched
+                _session.Channel.Title = _session.FetchedChannel.Title
+                _session.Channel.Link = _session.FetchedChannel.Link
+                Array.Sort(_session.Fetched, New EntryComparer())
 
                 '取得前に表示していた記事で、今回取得できなかったものを追加
                 For i As Integer = 0 To _session.OldItems.Length - 1
@@ -1055,33 +1055,33 @@ Public Class FeedPanel
                     strOldTitle = _session.OldItems(i).Title
                     strOldLink = _session.OldItems(i).Link
                     blnFound = False
-                    For j As Integer = 0 To _session.Deleted.Length - 1
+                    For j As Integer = 0 To _session.Fetched.Length - 1
                         Dim strNewTitle As String = ""
                         Dim strNewLink As String = ""
-                        strNewTitle = _session.Deleted(j).Title
-                        strNewLink = _session.Deleted(j).Link
+                        strNewTitle = _session.Fetched(j).Title
+                        strNewLink = _session.Fetched(j).Link
                         If strNewTitle = strOldTitle And strNewLink = strOldLink Then
                             blnFound = True
                             Exit For
                         End If
                     Next
                     If blnFound = False Then
-                        ReDim Preserve _session.Deleted(_session.Deleted.Length)
-                        _session.Deleted(_session.Deleted.Length - 1) = _session.OldItems(i)
+                        ReDim Preserve _session.Fetched(_session.Fetched.Length)
+                        _session.Fetched(_session.Fetched.Length - 1) = _session.OldItems(i)
                     End If
                 Next
                 _session.OldItems = Nothing
                 _session.OldItems = New AppGlobals.ArticleRecord() {}
 
                 '表示する記事を抽出
-                For k As Integer = 0 To _session.Deleted.Length - 1
-                    If ChkDisp(_session.Deleted(k).Title, _session.Deleted(k).Link, _session.Deleted(k).Published) = False Then
+                For k As Integer = 0 To _session.Fetched.Length - 1
+                    If ChkDisp(_session.Fetched(k).Title, _session.Fetched(k).Link, _session.Fetched(k).Published) = False Then
                         'NGワードを含むか
                         Dim blnNg As Boolean = False
-                        If _session.Options.FontName <> "" Then
-                            Dim strNgSplit() As String = _session.Options.FontName.Split(vbTab.ToCharArray)
+                        If _session.Options.HideWords <> "" Then
+                            Dim strNgSplit() As String = _session.Options.HideWords.Split(vbTab.ToCharArray)
                             For Each strWord As String In strNgSplit
-                                If strWord <> "" AndAlso _session.Deleted(k).Title.IndexOf(strWord) <> -1 Then
+                                If strWord <> "" AndAlso _session.Fetched(k).Title.IndexOf(strWord) <> -1 Then
                                     blnNg = True
                                     Exit For
                                 End If
@@ -1089,19 +1089,19 @@ Public Class FeedPanel
                         End If
                         '抽出条件に一致するか
                         Dim blnMatch As Boolean = True
-                        If _session.Options.Proxy <> "" AndAlso _session.Options.UseProxy Then
+                        If _session.Options.BoldWords <> "" AndAlso _session.Options.OnlyBold Then
                             blnMatch = False
-                            Dim strDangerSplit() As String = _session.Options.Proxy.Split(vbTab.ToCharArray)
+                            Dim strDangerSplit() As String = _session.Options.BoldWords.Split(vbTab.ToCharArray)
                             For Each strWord As String In strDangerSplit
-                                If strWord <> "" AndAlso _session.Deleted(k).Title.IndexOf(strWord) <> -1 Then
+                                If strWord <> "" AndAlso _session.Fetched(k).Title.IndexOf(strWord) <> -1 Then
                                     blnMatch = True
                                     Exit For
                                 End If
                             Next
                         End If
                         If blnNg = False And blnMatch Then
-                            If _session.Deleted(k).Published > _session.Range.[End] Then
-                                _session.Range.[End] = _session.Deleted(k).Published
+                            If _session.Fetched(k).Published > _session.Status.NewestPublished Then
+                                _session.Status.NewestPublished = _session.Fetched(k).Published
                             End If
                             If _session.Items.Length = 0 Then
                                 ReDim _session.Items(0)
@@ -1109,21 +1109,21 @@ Public Class FeedPanel
                                 ReDim Preserve _session.Items(_session.Items.Length)
                             End If
                             With _session.Items(_session.Items.Length - 1)
-                                .Title = _session.Deleted(k).Title
-                                .Link = _session.Deleted(k).Link
-                                .Published = _session.Deleted(k).Published
+                                .Title = _session.Fetched(k).Title
+                                .Link = _session.Fetched(k).Link
+                                .Published = _session.Fetched(k).Published
                                 .Updated = dtmSet
                             End With
                         End If
                     End If
                 Next
-                _session.Deleted = Nothing
-                _session.Deleted = New AppGlobals.ArticleRecord() {}
-                _session.ProxyCredentials.UserName = ""
-                _session.ProxyCredentials.Password = ""
+                _session.Fetched = Nothing
+                _session.Fetched = New AppGlobals.ArticleRecord() {}
+                _session.FetchedChannel.Title = ""
+                _session.FetchedChannel.Link = ""
 
-                If _session.Items.Length > _session.Options.RefreshMinutes Then
-                    Array.Resize(_session.Items, _session.Options.RefreshMinutes)     '最大表示数を超える項目を削除
+                If _session.Items.Length > _session.Options.MaxCount Then
+                    Array.Resize(_session.Items, _session.Options.MaxCount)     '最大表示数を超える項目を削除
                 End If
             End If
         Catch ex As Exception
@@ -1134,7 +1134,7 @@ Public Class FeedPanel
         Call EnablePicture()        '各コントロールを有効にする
         RaiseEvent FetchCompleted(Me)
         ' A panel deleted while its fetch ran is not started again.
-        If Me._session.Options.MaxItems <> 0 AndAlso Not Me.IsDisposed Then    '自動取得しない場合は発動させない
+        If Me._session.Options.UpdateInterval <> 0 AndAlso Not Me.IsDisposed Then    '自動取得しない場合は発動させない
             Me.timGet.Interval = 60000         '一分後に再度有効化する
             Me.timGet.Enabled = True           'タイマースタート
         End If

@@ -414,61 +414,61 @@ Partial Public Class MainForm
             Dim options As AppGlobals.ReaderOptions
             Dim lastUpdate As AppGlobals.LastUpdate
             If index = 0 Then
-                options.ShowImages = True
-                options.Host = "お知らせ"
-                options.Route = "http://www." & AppGlobals.ProductDomain & "/soft_message/superfeedreader/?ver=" _
+                options.IsTitleFixed = True
+                options.FixedTitle = "お知らせ"
+                options.Url = "http://www." & AppGlobals.ProductDomain & "/soft_message/superfeedreader/?ver=" _
                                     & My.Application.Info.Version.Major.ToString() & "." & My.Application.Info.Version.Minor.ToString("00")
                 ' 60 * 24 = 1440.
-                options.MaxItems = 60 * 24
-                options.RefreshMinutes = 10
-                options.Proxy = ""
-                options.UseProxy = False
-                options.ShowDescription = True
-                options.FontName = ""
-                options.CompactMode = True
-                options.SortDescending = True
+                options.UpdateInterval = 60 * 24
+                options.MaxCount = 10
+                options.BoldWords = ""
+                options.OnlyBold = False
+                options.OnlyBoldFormatIsNormal = True
+                options.HideWords = ""
+                options.WordWrap = True
+                options.NoCache = True
 
                 records = {}
             Else
-                ' Registry value names do not match the field names. For example, ShowImages is
-                ' stored as "TitleFix", MaxItems as "Timer" and RefreshMinutes as "MaxCount".
+                ' Registry value names do not all match the field names. For example, IsTitleFixed
+                ' is stored as "TitleFix" and UpdateInterval as "Timer".
                 ' OnFormClosing must write the same names.
-                options.ShowImages = CInt(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "TitleFix", "0").ToString()) = 1
-                options.Host = GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "TitleByFix", "").ToString()
-                options.Route = GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "Url", "").ToString()
-                options.MaxItems = CInt(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "Timer", "10").ToString())
-                options.RefreshMinutes = CInt(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "MaxCount", "10").ToString())
-                options.Proxy = GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "BoldString", "").ToString()
+                options.IsTitleFixed = CInt(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "TitleFix", "0").ToString()) = 1
+                options.FixedTitle = GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "TitleByFix", "").ToString()
+                options.Url = GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "Url", "").ToString()
+                options.UpdateInterval = CInt(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "Timer", "10").ToString())
+                options.MaxCount = CInt(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "MaxCount", "10").ToString())
+                options.BoldWords = GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "BoldString", "").ToString()
 
                 ' Lists are kept tab-separated. A stored value with no tab at all has its spaces
                 ' turned into tabs.
-                If options.Proxy <> "" AndAlso options.Proxy.IndexOf(vbTab) = -1 Then
-                    options.Proxy = options.Proxy.Replace(" ", vbTab)
+                If options.BoldWords <> "" AndAlso options.BoldWords.IndexOf(vbTab) = -1 Then
+                    options.BoldWords = options.BoldWords.Replace(" ", vbTab)
                 End If
 
-                options.UseProxy = CInt(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "OnlyBold", "0").ToString()) = 1
-                options.ShowDescription = CInt(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "OnlyBoldFormatIsNormal", "1").ToString()) = 1
-                options.FontName = GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "HideString", "").ToString()
-                If options.FontName <> "" AndAlso options.FontName.IndexOf(vbTab) = -1 Then
-                    options.FontName = options.FontName.Replace(" ", vbTab)
+                options.OnlyBold = CInt(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "OnlyBold", "0").ToString()) = 1
+                options.OnlyBoldFormatIsNormal = CInt(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "OnlyBoldFormatIsNormal", "1").ToString()) = 1
+                options.HideWords = GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "HideString", "").ToString()
+                If options.HideWords <> "" AndAlso options.HideWords.IndexOf(vbTab) = -1 Then
+                    options.HideWords = options.HideWords.Replace(" ", vbTab)
                 End If
-                options.CompactMode = CInt(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "Wardrap", "1").ToString()) = 1
-                options.SortDescending = CInt(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "ExParam", "1").ToString()) = 1
+                options.WordWrap = CInt(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "Wardrap", "1").ToString()) = 1
+                options.NoCache = CInt(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "ExParam", "1").ToString()) = 1
                 records = {}
             End If
 
             If records Is Nothing Then
                 records = {}
             End If
-            lastUpdate.Checked = CDate(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "KidokuTime", Date.MinValue.ToString()).ToString())
+            lastUpdate.ReadUntil = CDate(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "KidokuTime", Date.MinValue.ToString()).ToString())
             beforeTitle = GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "BeforeGetTitle", "").ToString()
             ' A future checked time on the notice feed is reset to Date.MinValue.
-            If index = 0 And lastUpdate.Checked > Now Then
-                lastUpdate.Checked = Date.MinValue
+            If index = 0 And lastUpdate.ReadUntil > Now Then
+                lastUpdate.ReadUntil = Date.MinValue
             End If
-            ' Registry slots with an empty Route are skipped. The notice feed at index 0 is always
+            ' Registry slots with an empty Url are skipped. The notice feed at index 0 is always
             ' added.
-            If index = 0 Or options.Route <> "" Then
+            If index = 0 Or options.Url <> "" Then
                 AddFeed(options, lastUpdate, beforeTitle, records)
             End If
         Next
@@ -550,23 +550,23 @@ Partial Public Class MainForm
         ' taken from a panel is independent until it is passed back through SetSession.
         doc.Options = options
         doc.LastChecked = lastUpdate
-        doc.Range.Start = DateTime.MinValue
-        doc.Range.[End] = DateTime.MinValue
-        doc.Range.Query = ""
-        doc.Range.Count = 0
-        doc.Range.IsRead = False
-        doc.Range.Flagged = False
-        doc.Credentials.UserName = beforeTitle
-        doc.Credentials.Password = ""
+        doc.Status.LastFetch = DateTime.MinValue
+        doc.Status.NewestPublished = DateTime.MinValue
+        doc.Status.ErrorMessage = ""
+        doc.Status.ErrorCount = 0
+        doc.Status.FetchNow = False
+        doc.Status.KeepRetrying = False
+        doc.Channel.Title = beforeTitle
+        doc.Channel.Link = ""
         doc.Items = {}
         doc.OldItems = {}
-        doc.ProxyCredentials.UserName = ""
-        doc.ProxyCredentials.Password = ""
-        doc.Deleted = {}
-        doc.Language = ""
-        doc.Unread = records
-        doc.Archive = {}
-        doc.IsDirty = False
+        doc.FetchedChannel.Title = ""
+        doc.FetchedChannel.Link = ""
+        doc.Fetched = {}
+        doc.FetchError = ""
+        doc.ReadItems = records
+        doc.LastFetched = {}
+        doc.NoDateNoticeShown = False
 
         _feeds(index).SetSession(doc, True)
     End Sub
@@ -586,8 +586,8 @@ Partial Public Class MainForm
             cancel = True
             Exit Sub
         End If
-        ' IsInitialized is set while a modal dialog is open, and no fetch starts during that time.
-        If AppGlobals.IsInitialized Then
+        ' IsDialogOpen is set while a modal dialog is open, and no fetch starts during that time.
+        If AppGlobals.IsDialogOpen Then
             cancel = True
             Exit Sub
         End If
@@ -647,7 +647,7 @@ Partial Public Class MainForm
 
     Private Sub OnFeedEdit(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim index As Integer = Integer.Parse(DirectCast(sender, FeedPanel).Name)
-        AppGlobals.IsInitialized = True
+        AppGlobals.IsDialogOpen = True
         Using dialog As New EditFeedForm
             Dim doc As AppGlobals.FeedDocument
             Dim url As String
@@ -655,14 +655,14 @@ Partial Public Class MainForm
                 ' The session is copied here. Changes reach the panel only through SetSession when
                 ' OK is pressed.
                 doc = DirectCast(sender, FeedPanel)._session
-                If doc.Options.ShowImages Then
+                If doc.Options.IsTitleFixed Then
                     .FixedTitleRadio.Checked = True
-                    .TitleBox.Text = doc.Options.Host
+                    .TitleBox.Text = doc.Options.FixedTitle
                 Else
                     .AutoTitleRadio.Checked = True
                     .TitleBox.Text = ""
                 End If
-                url = doc.Options.Route
+                url = doc.Options.Url
                 ' Routes under this fixed path are shown as a tag plus the query string, with the
                 ' URL box disabled so the path cannot be edited.
                 If url.IndexOf(AppGlobals.AmazonRedirectUrl) <> -1 Then
@@ -672,91 +672,91 @@ Partial Public Class MainForm
                     .UrlBox.Enabled = True
                 End If
                 .UrlBox.Text = url
-                .IntervalComboBox.Text = doc.Options.MaxItems.ToString()
-                .MaxCountComboBox.Text = doc.Options.RefreshMinutes.ToString()
-                .BoldStringBox.Text = doc.Options.Proxy.Replace(vbTab, vbCrLf)
-                If doc.Options.Proxy = "" Then
+                .IntervalComboBox.Text = doc.Options.UpdateInterval.ToString()
+                .MaxCountComboBox.Text = doc.Options.MaxCount.ToString()
+                .BoldStringBox.Text = doc.Options.BoldWords.Replace(vbTab, vbCrLf)
+                If doc.Options.BoldWords = "" Then
                     .OnlyBoldCheck.Checked = False
                     .NormalFormatCheck.Checked = True
                 Else
-                    .OnlyBoldCheck.Checked = doc.Options.UseProxy
+                    .OnlyBoldCheck.Checked = doc.Options.OnlyBold
                     If .OnlyBoldCheck.Checked Then
-                        .NormalFormatCheck.Checked = doc.Options.ShowDescription
+                        .NormalFormatCheck.Checked = doc.Options.OnlyBoldFormatIsNormal
                     Else
                         .NormalFormatCheck.Checked = True
                     End If
                 End If
-                .ExcludeStringBox.Text = doc.Options.FontName.Replace(vbTab, vbCrLf)
-                .WordWrapCheckBox.Checked = doc.Options.CompactMode
-                .RandomParamCheck.Checked = doc.Options.SortDescending
+                .ExcludeStringBox.Text = doc.Options.HideWords.Replace(vbTab, vbCrLf)
+                .WordWrapCheckBox.Checked = doc.Options.WordWrap
+                .RandomParamCheck.Checked = doc.Options.NoCache
                 .RefreshControlStates()
                 If .ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
-                    doc.Options.ShowImages = .FixedTitleRadio.Checked
+                    doc.Options.IsTitleFixed = .FixedTitleRadio.Checked
                     If .FixedTitleRadio.Checked Then
-                        doc.Options.Host = .TitleBox.Text
+                        doc.Options.FixedTitle = .TitleBox.Text
                     Else
-                        doc.Options.Host = ""
+                        doc.Options.FixedTitle = ""
                     End If
                     ' For routes on this host, values under 120 are raised to 120 after telling
                     ' the user.
-                    If doc.Options.Route.IndexOf(AppGlobals.ProductDomain) <> -1 Then
+                    If doc.Options.Url.IndexOf(AppGlobals.ProductDomain) <> -1 Then
                         If Integer.Parse(.IntervalComboBox.Text) < 120 Then
                             Messages.ShowMessage("このサイトへの最低更新間隔は、" & 120 & "分となります。", MsgBoxStyle.Information, My.Application.Info.Title, 0)
-                            doc.Options.MaxItems = 120
+                            doc.Options.UpdateInterval = 120
                         Else
-                            doc.Options.MaxItems = Integer.Parse(.IntervalComboBox.Text)
+                            doc.Options.UpdateInterval = Integer.Parse(.IntervalComboBox.Text)
                         End If
                     Else
-                        doc.Options.MaxItems = Integer.Parse(.IntervalComboBox.Text)
+                        doc.Options.UpdateInterval = Integer.Parse(.IntervalComboBox.Text)
                     End If
-                    doc.Options.RefreshMinutes = Integer.Parse(.MaxCountComboBox.Text)
+                    doc.Options.MaxCount = Integer.Parse(.MaxCountComboBox.Text)
                     ' Lines become one tab-separated list with a trailing tab, runs of tabs are
                     ' collapsed, and a lone tab becomes empty. For example, "a" CRLF CRLF "b"
                     ' becomes "a<tab><tab>b", then "a<tab><tab>b<tab>", then "a<tab>b<tab>".
-                    doc.Options.Proxy = .BoldStringBox.Text.Replace(vbCr, "").Replace(vbLf, vbTab)
-                    If doc.Options.Proxy <> "" AndAlso doc.Options.Proxy.Substring(doc.Options.Proxy.Length - 1, 1) <> vbTab Then
-                        doc.Options.Proxy = doc.Options.Proxy & vbTab
+                    doc.Options.BoldWords = .BoldStringBox.Text.Replace(vbCr, "").Replace(vbLf, vbTab)
+                    If doc.Options.BoldWords <> "" AndAlso doc.Options.BoldWords.Substring(doc.Options.BoldWords.Length - 1, 1) <> vbTab Then
+                        doc.Options.BoldWords = doc.Options.BoldWords & vbTab
                     End If
-                    Do Until doc.Options.Proxy.IndexOf(vbTab & vbTab) = -1
-                        doc.Options.Proxy = doc.Options.Proxy.Replace(vbTab & vbTab, vbTab)
+                    Do Until doc.Options.BoldWords.IndexOf(vbTab & vbTab) = -1
+                        doc.Options.BoldWords = doc.Options.BoldWords.Replace(vbTab & vbTab, vbTab)
                     Loop
-                    If doc.Options.Proxy = vbTab Then
-                        doc.Options.Proxy = ""
+                    If doc.Options.BoldWords = vbTab Then
+                        doc.Options.BoldWords = ""
                     End If
                     ' With no bold strings, the two bold options fall back to off and on whatever
                     ' the check boxes say.
                     If .BoldStringBox.Text = "" Then
-                        doc.Options.UseProxy = False
-                        doc.Options.ShowDescription = True
+                        doc.Options.OnlyBold = False
+                        doc.Options.OnlyBoldFormatIsNormal = True
                     Else
-                        doc.Options.UseProxy = .OnlyBoldCheck.Checked
+                        doc.Options.OnlyBold = .OnlyBoldCheck.Checked
                         If .OnlyBoldCheck.Checked Then
-                            doc.Options.ShowDescription = .NormalFormatCheck.Checked
+                            doc.Options.OnlyBoldFormatIsNormal = .NormalFormatCheck.Checked
                         Else
-                            doc.Options.ShowDescription = True
+                            doc.Options.OnlyBoldFormatIsNormal = True
                         End If
                     End If
-                    doc.Options.FontName = .ExcludeStringBox.Text.Replace(vbCr, "").Replace(vbLf, vbTab)
-                    If doc.Options.FontName <> "" AndAlso doc.Options.FontName.Substring(doc.Options.FontName.Length - 1, 1) <> vbTab Then
-                        doc.Options.FontName = doc.Options.FontName & vbTab
+                    doc.Options.HideWords = .ExcludeStringBox.Text.Replace(vbCr, "").Replace(vbLf, vbTab)
+                    If doc.Options.HideWords <> "" AndAlso doc.Options.HideWords.Substring(doc.Options.HideWords.Length - 1, 1) <> vbTab Then
+                        doc.Options.HideWords = doc.Options.HideWords & vbTab
                     End If
-                    Do Until doc.Options.FontName.IndexOf(vbTab & vbTab) = -1
-                        doc.Options.FontName = doc.Options.FontName.Replace(vbTab & vbTab, vbTab)
+                    Do Until doc.Options.HideWords.IndexOf(vbTab & vbTab) = -1
+                        doc.Options.HideWords = doc.Options.HideWords.Replace(vbTab & vbTab, vbTab)
                     Loop
-                    If doc.Options.FontName = vbTab Then
-                        doc.Options.FontName = ""
+                    If doc.Options.HideWords = vbTab Then
+                        doc.Options.HideWords = ""
                     End If
-                    doc.Options.CompactMode = .WordWrapCheckBox.Checked
-                    doc.Options.SortDescending = .RandomParamCheck.Checked
+                    doc.Options.WordWrap = .WordWrapCheckBox.Checked
+                    doc.Options.NoCache = .RandomParamCheck.Checked
                     DirectCast(sender, FeedPanel).SetSession(doc, True)
                     ' Only these two lists are written at once. All other options are saved in
                     ' OnFormClosing.
-                    SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "BoldString", _feeds(index)._session.Options.Proxy)
-                    SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "HideString", _feeds(index)._session.Options.FontName)
+                    SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "BoldString", _feeds(index)._session.Options.BoldWords)
+                    SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "HideString", _feeds(index)._session.Options.HideWords)
                 End If
             End With
         End Using
-        AppGlobals.IsInitialized = False
+        AppGlobals.IsDialogOpen = False
     End Sub
 
     Private Sub OnFeedError(ByVal sender As Object, ByVal message As String)
@@ -1066,7 +1066,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub OnOptionMenuClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles OptionMenuItem.Click
-        AppGlobals.IsInitialized = True
+        AppGlobals.IsDialogOpen = True
         ' A deep copy of the theme is kept and put back if the dialog is cancelled. ApplySettings
         ' runs in both cases.
         Dim backup As DisplaySettings = DirectCast(ObjectCloner.DeepCopy(AppGlobals.ActiveTheme), DisplaySettings)
@@ -1079,7 +1079,7 @@ Partial Public Class MainForm
             End With
         End Using
         ApplySettings()
-        AppGlobals.IsInitialized = False
+        AppGlobals.IsDialogOpen = False
     End Sub
 
     Private Sub OnTopmostMenuClick(ByVal sender As System.Object, _
@@ -1129,7 +1129,7 @@ Partial Public Class MainForm
                        ByVal e As System.Windows.Forms.MouseEventArgs) Handles picAdd.MouseDown
         Dim options As AppGlobals.ReaderOptions
         If e.Button = MouseButtons.Left Then
-            AppGlobals.IsInitialized = True
+            AppGlobals.IsDialogOpen = True
             Using dialog As New FeedAddForm
                 Dim lastUpdate As AppGlobals.LastUpdate
                 With dialog
@@ -1147,61 +1147,61 @@ Partial Public Class MainForm
                         If exists Then
                             Messages.ShowMessage("追加できません。" & vbCrLf & "このURLはすでに追加されています。", MsgBoxStyle.Exclamation, My.Application.Info.Title, 0)
                         Else
-                            options.ShowImages = .RbnTitleFix.Checked
+                            options.IsTitleFixed = .RbnTitleFix.Checked
                             If .RbnTitleFix.Checked Then
-                                options.Host = .TxtTitle.Text
+                                options.FixedTitle = .TxtTitle.Text
                             Else
-                                options.Host = ""
+                                options.FixedTitle = ""
                             End If
-                            options.Route = .TxtUrl.Text.Trim()
+                            options.Url = .TxtUrl.Text.Trim()
                             ' The same 120 minimum and the same list normalization as in
                             ' OnFeedEdit apply to new feeds.
                             If .TxtUrl.Text.IndexOf(AppGlobals.ProductDomain) <> -1 Then
                                 If Integer.Parse(.CboTime.Text) < 120 Then
                                     Messages.ShowMessage("このサイトへの最低更新間隔は、" & 120 & "分となります。", MsgBoxStyle.Information, My.Application.Info.Title, 0)
-                                    options.MaxItems = 120
+                                    options.UpdateInterval = 120
                                 Else
-                                    options.MaxItems = Integer.Parse(.CboTime.Text)
+                                    options.UpdateInterval = Integer.Parse(.CboTime.Text)
                                 End If
                             Else
-                                options.MaxItems = Integer.Parse(.CboTime.Text)
+                                options.UpdateInterval = Integer.Parse(.CboTime.Text)
                             End If
-                            options.RefreshMinutes = Integer.Parse(.CboMaxCount.Text)
-                            options.Proxy = .TxtBoldString.Text.Replace(vbCr, "").Replace(vbLf, vbTab)
-                            If options.Proxy <> "" AndAlso options.Proxy.Substring(options.Proxy.Length - 1, 1) <> vbTab Then
-                                options.Proxy = options.Proxy & vbTab
+                            options.MaxCount = Integer.Parse(.CboMaxCount.Text)
+                            options.BoldWords = .TxtBoldString.Text.Replace(vbCr, "").Replace(vbLf, vbTab)
+                            If options.BoldWords <> "" AndAlso options.BoldWords.Substring(options.BoldWords.Length - 1, 1) <> vbTab Then
+                                options.BoldWords = options.BoldWords & vbTab
                             End If
-                            Do Until options.Proxy.IndexOf(vbTab & vbTab) = -1
-                                options.Proxy = options.Proxy.Replace(vbTab & vbTab, vbTab)
+                            Do Until options.BoldWords.IndexOf(vbTab & vbTab) = -1
+                                options.BoldWords = options.BoldWords.Replace(vbTab & vbTab, vbTab)
                             Loop
-                            If options.Proxy = vbTab Then
-                                options.Proxy = ""
+                            If options.BoldWords = vbTab Then
+                                options.BoldWords = ""
                             End If
                             If .TxtBoldString.Text = "" Then
-                                options.UseProxy = False
-                                options.ShowDescription = True
+                                options.OnlyBold = False
+                                options.OnlyBoldFormatIsNormal = True
                             Else
-                                options.UseProxy = .ChkOnlyBold.Checked
+                                options.OnlyBold = .ChkOnlyBold.Checked
                                 If .ChkOnlyBold.Checked Then
-                                    options.ShowDescription = .ChkOnlyBoldFormatIsNormal.Checked
+                                    options.OnlyBoldFormatIsNormal = .ChkOnlyBoldFormatIsNormal.Checked
                                 Else
-                                    options.ShowDescription = True
+                                    options.OnlyBoldFormatIsNormal = True
                                 End If
                             End If
-                            options.FontName = .TxtHideString.Text.Replace(vbCr, "").Replace(vbLf, vbTab)
-                            If options.FontName <> "" AndAlso options.FontName.Substring(options.FontName.Length - 1, 1) <> vbTab Then
-                                options.FontName = options.FontName & vbTab
+                            options.HideWords = .TxtHideString.Text.Replace(vbCr, "").Replace(vbLf, vbTab)
+                            If options.HideWords <> "" AndAlso options.HideWords.Substring(options.HideWords.Length - 1, 1) <> vbTab Then
+                                options.HideWords = options.HideWords & vbTab
                             End If
-                            Do Until options.FontName.IndexOf(vbTab & vbTab) = -1
-                                options.FontName = options.FontName.Replace(vbTab & vbTab, vbTab)
+                            Do Until options.HideWords.IndexOf(vbTab & vbTab) = -1
+                                options.HideWords = options.HideWords.Replace(vbTab & vbTab, vbTab)
                             Loop
-                            If options.FontName = vbTab Then
-                                options.FontName = ""
+                            If options.HideWords = vbTab Then
+                                options.HideWords = ""
                             End If
-                            options.CompactMode = .ChkWardrap.Checked
-                            options.SortDescending = .ChkExParam.Checked
+                            options.WordWrap = .ChkWardrap.Checked
+                            options.NoCache = .ChkExParam.Checked
 
-                            lastUpdate.Checked = Date.MinValue
+                            lastUpdate.ReadUntil = Date.MinValue
                             Try
                                 Dim records As AppGlobals.ArticleRecord() = {}
                                 AddFeed(options, lastUpdate, "", records)
@@ -1213,7 +1213,7 @@ Partial Public Class MainForm
                     End If
                 End With
             End Using
-            AppGlobals.IsInitialized = False
+            AppGlobals.IsDialogOpen = False
         End If
     End Sub
 
@@ -1268,20 +1268,20 @@ Partial Public Class MainForm
             ' Index 0 stores only its read time and last title, because its options are fixed in
             ' OnFormLoad.
             If index <> 0 Then
-                SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "TitleFix", IIf(_feeds(index)._session.Options.ShowImages, "1", "0").ToString())
-                SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "TitleByFix", _feeds(index)._session.Options.Host)
-                SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "Url", _feeds(index)._session.Options.Route)
-                SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "Timer", _feeds(index)._session.Options.MaxItems.ToString())
-                SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "MaxCount", _feeds(index)._session.Options.RefreshMinutes.ToString())
-                SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "BoldString", _feeds(index)._session.Options.Proxy)
-                SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "OnlyBold", IIf(_feeds(index)._session.Options.UseProxy, "1", "0").ToString())
-                SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "OnlyBoldFormatIsNormal", IIf(_feeds(index)._session.Options.ShowDescription, "1", "0").ToString())
-                SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "HideString", _feeds(index)._session.Options.FontName)
-                SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "Wardrap", IIf(_feeds(index)._session.Options.CompactMode, "1", "0").ToString())
-                SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "ExParam", IIf(_feeds(index)._session.Options.SortDescending, "1", "0").ToString())
+                SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "TitleFix", IIf(_feeds(index)._session.Options.IsTitleFixed, "1", "0").ToString())
+                SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "TitleByFix", _feeds(index)._session.Options.FixedTitle)
+                SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "Url", _feeds(index)._session.Options.Url)
+                SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "Timer", _feeds(index)._session.Options.UpdateInterval.ToString())
+                SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "MaxCount", _feeds(index)._session.Options.MaxCount.ToString())
+                SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "BoldString", _feeds(index)._session.Options.BoldWords)
+                SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "OnlyBold", IIf(_feeds(index)._session.Options.OnlyBold, "1", "0").ToString())
+                SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "OnlyBoldFormatIsNormal", IIf(_feeds(index)._session.Options.OnlyBoldFormatIsNormal, "1", "0").ToString())
+                SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "HideString", _feeds(index)._session.Options.HideWords)
+                SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "Wardrap", IIf(_feeds(index)._session.Options.WordWrap, "1", "0").ToString())
+                SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "ExParam", IIf(_feeds(index)._session.Options.NoCache, "1", "0").ToString())
             End If
-            SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "KidokuTime", _feeds(index)._session.LastChecked.Checked.ToString())
-            SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "BeforeGetTitle", _feeds(index)._session.Credentials.UserName.ToString())
+            SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "KidokuTime", _feeds(index)._session.LastChecked.ReadUntil.ToString())
+            SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "BeforeGetTitle", _feeds(index)._session.Channel.Title.ToString())
         Next
 
         'レジストリ書き込み
@@ -1335,9 +1335,9 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub OnAboutMenuClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutMenuItem.Click
-        AppGlobals.IsInitialized = True
+        AppGlobals.IsDialogOpen = True
         My.Forms.AboutForm.ShowDialog()
-        AppGlobals.IsInitialized = False
+        AppGlobals.IsDialogOpen = False
     End Sub
 
     Private Sub OnScrollChanged(ByVal value As Integer) Handles useVScroll.ScrollChanged

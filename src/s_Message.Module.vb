@@ -8,9 +8,9 @@ Friend Module Messages
     ''' <param name="timeout">自動で閉じるまでのカウント(0なら標準のメッセージボックス)</param>
     ''' <returns>押されたボタン</returns>
     Friend Function ShowMessage(ByVal prompt As String, ByVal style As MsgBoxStyle, ByVal title As String, Optional ByVal timeout As Integer = 0) As MsgBoxResult
-        ' IsInitialized is True while the dialog is open and is set back to False before
+        ' IsDialogOpen is True while the dialog is open and is set back to False before
         ' returning.
-        AppGlobals.IsInitialized = True
+        AppGlobals.IsDialogOpen = True
         Dim msgResult As MsgBoxResult
         If timeout = 0 Then
             msgResult = MsgBox(prompt, style, title)
@@ -170,7 +170,7 @@ Friend Module Messages
                 End With
             End Using
         End If
-        AppGlobals.IsInitialized = False
+        AppGlobals.IsDialogOpen = False
         Return msgResult
     End Function
 End Module

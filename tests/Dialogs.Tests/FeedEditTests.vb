@@ -44,8 +44,8 @@ Public Class FeedEditTests
             Assert.False(okWhileEmpty)
             Assert.True(Pump(Function() Feeds(form).Length = 2 AndAlso Fetched(Feeds(form)(1))))
             Assert.Equal({"one"}, ItemTexts(Feeds(form)(1)))
-            Assert.Equal("one" & vbTab & "two" & vbTab, Feeds(form)(1)._session.Options.Proxy)
-            Assert.Equal("three" & vbTab, Feeds(form)(1)._session.Options.FontName)
+            Assert.Equal("one" & vbTab & "two" & vbTab, Feeds(form)(1)._session.Options.BoldWords)
+            Assert.Equal("three" & vbTab, Feeds(form)(1)._session.Options.HideWords)
 
             Dim refusal As Func(Of String) = AnswerMsgBox(DialogResult.OK)
             AddFeed(form, Sub(d) d.TxtUrl.Text = url)
@@ -57,7 +57,7 @@ Public Class FeedEditTests
             Assert.Contains("120分", floor())
             Assert.Equal(3, Feeds(form).Length)
             Assert.StartsWith(Global.Dialogs.AppGlobals.AmazonRedirectUrl, Feeds(form)(2).FeedUrl)
-            Assert.Equal(120, Feeds(form)(2)._session.Options.MaxItems)
+            Assert.Equal(120, Feeds(form)(2)._session.Options.UpdateInterval)
             CloseApp(form)
             Assert.Equal(url, GetSetting(AppName, "feed\1", "Url", ""))
         End Using
@@ -82,7 +82,7 @@ Public Class FeedEditTests
             Feeds(form)(1).EditMenuItem.PerformClick()
             Assert.Equal(Base & "edited.xml 10 10", shown)
             Assert.Equal("beta" & vbTab, GetSetting(AppName, "feed\1", "BoldString", ""))
-            Assert.Equal(5, Feeds(form)(1)._session.Options.RefreshMinutes)
+            Assert.Equal(5, Feeds(form)(1)._session.Options.MaxCount)
             Assert.True(Pump(Function() Fetched(Feeds(form)(1))))
 
             Dim locked As Boolean = True
@@ -156,12 +156,12 @@ Public Class FeedEditTests
             StoreFeed(2, Base & "undated.xml")
             Dim form As Form = StartApp(3)
             Dim datedFeed As Global.Dialogs.FeedPanel = Feeds(form)(1)
-            Dim newest As Date = datedFeed._session.Range.End
+            Dim newest As Date = datedFeed._session.Status.NewestPublished
             Click(FindControl(Of PictureBox)(datedFeed, "picKidoku"))
             Assert.True(Pump(Function() Fetched(datedFeed) AndAlso datedFeed._session.Items.Length = 0))
-            Assert.Equal(newest, datedFeed._session.LastChecked.Checked)
+            Assert.Equal(newest, datedFeed._session.LastChecked.ReadUntil)
             server.WriteFile("f/dated.xml", Rss2("dated", "http://dated.example/", Rss2Item("old", "http://dated.example/0", "Mon, 14 Dec 2026 10:00:00 +0900"), Rss2Item("new", "http://dated.example/1", "Mon, 14 Dec 2026 11:00:00 +0900"), Rss2Item("newer", "http://dated.example/9", "Tue, 15 Dec 2026 10:00:00 +0900")))
-            datedFeed._session.Range.Start = Now.AddMinutes(-10)
+            datedFeed._session.Status.LastFetch = Now.AddMinutes(-10)
             TickNow(datedFeed)
             Assert.Equal({"newer"}, ItemTexts(datedFeed))
             Click(FindControl(Of PictureBox)(datedFeed, "picReset"))
@@ -176,7 +176,7 @@ Public Class FeedEditTests
             ' Later the same item comes with a later date, and its title and link keep it read.
             Threading.Thread.Sleep(1100)
             server.WriteFile("f/undated.xml", Rss2("Undated", "http://u.example/", Rss2Item("plain", "http://u.example/1", fetchTime()), Rss2Item("fresh", "http://u.example/2", fetchTime())))
-            undated._session.Range.Start = Now.AddMinutes(-10)
+            undated._session.Status.LastFetch = Now.AddMinutes(-10)
             TickNow(undated)
             Assert.Equal({"fresh"}, ItemTexts(undated))
             CloseApp(form)

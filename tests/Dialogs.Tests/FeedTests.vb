@@ -24,8 +24,8 @@ Public Class FeedTests
             Assert.Equal({"newer", "older"}, ItemTexts(f(1)))
             Assert.Equal({"rdf new", "rdf old"}, ItemTexts(f(2)))
             Assert.Equal({"atom new", "atom old"}, ItemTexts(f(3)))
-            Assert.Equal({"Two", "One", "Atom"}, f.Skip(1).Select(Function(p) p._session.Credentials.UserName).ToArray())
-            Assert.Equal({"http://two.example/", "http://one.example/", "http://atom.example/"}, f.Skip(1).Select(Function(p) p._session.Credentials.Password).ToArray())
+            Assert.Equal({"Two", "One", "Atom"}, f.Skip(1).Select(Function(p) p._session.Channel.Title).ToArray())
+            Assert.Equal({"http://two.example/", "http://one.example/", "http://atom.example/"}, f.Skip(1).Select(Function(p) p._session.Channel.Link).ToArray())
             Assert.Equal("http://atom.example/2", f(3)._session.Items(0).Link)
             ' A row collapsed by empty text takes the height of the text it gets next.
             Dim row As Global.Dialogs.FeedItemControl = Descendants(Of Global.Dialogs.FeedItemControl)(f(1))(0)
@@ -73,7 +73,7 @@ Public Class FeedTests
             ' Within the interval (10 minutes) a tick fetches nothing.
             TickNow(feed)
             Assert.Equal({"first"}, ItemTexts(feed))
-            feed._session.Range.Start = Now.AddMinutes(-10)
+            feed._session.Status.LastFetch = Now.AddMinutes(-10)
             TickNow(feed)
             Assert.Equal({"second", "first"}, ItemTexts(feed))
             CloseApp(form)
@@ -87,8 +87,8 @@ Public Class FeedTests
             StoreFeed(1, Base & "missing.xml")
             Dim form As Form = StartApp(2)
             Dim feed As Global.Dialogs.FeedPanel = Feeds(form)(1)
-            Assert.NotEqual("", feed._session.Range.Query)
-            Assert.Equal({feed._session.Range.Query}, ItemTexts(feed))
+            Assert.NotEqual("", feed._session.Status.ErrorMessage)
+            Assert.Equal({feed._session.Status.ErrorMessage}, ItemTexts(feed))
             For retry As Integer = 1 To 3
                 TickNow(feed)
                 Assert.True(server.Saw("GET " & Base & "missing.xml", 2 * (retry + 1)))

@@ -50,7 +50,7 @@ Friend Module Harness
         Catch ex As ArgumentException
         End Try
         Global.Dialogs.AppGlobals.FeedInfo = New Global.Dialogs.AppGlobals.FeedInfo2()
-        Global.Dialogs.AppGlobals.IsInitialized = False
+        Global.Dialogs.AppGlobals.IsDialogOpen = False
     End Sub
 
     ''' <summary>
@@ -172,7 +172,7 @@ Friend Module Harness
     End Sub
 
     Friend Function Fetched(ByVal feed As Global.Dialogs.FeedPanel) As Boolean
-        Return feed._session.Range.Start <> Date.MinValue AndAlso Not Fetching(feed)
+        Return feed._session.Status.LastFetch <> Date.MinValue AndAlso Not Fetching(feed)
     End Function
 
     ''' <summary>
@@ -187,10 +187,10 @@ Friend Module Harness
     ''' </summary>
     Friend Sub TickNow(ByVal feed As Global.Dialogs.FeedPanel)
         Dim timer As Timer = DirectCast(GetField(feed, "timGet"), Timer)
-        Dim before As Date = feed._session.Range.Start
+        Dim before As Date = feed._session.Status.LastFetch
         timer.Interval = 10
         timer.Enabled = True
-        Pump(Function() feed._session.Range.Start <> before AndAlso Fetched(feed), 30)
+        Pump(Function() feed._session.Status.LastFetch <> before AndAlso Fetched(feed), 30)
     End Sub
 
     ''' <summary>

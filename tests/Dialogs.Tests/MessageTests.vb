@@ -23,7 +23,7 @@ Public Class MessageTests
         Dim started As DateTime = DateTime.Now
         Assert.Equal(MsgBoxResult.No, Global.Dialogs.Messages.ShowMessage("question", MsgBoxStyle.YesNo, "title", 1))
         Assert.InRange((DateTime.Now - started).TotalSeconds, 1, 10)
-        Assert.False(Global.Dialogs.AppGlobals.IsInitialized)
+        Assert.False(Global.Dialogs.AppGlobals.IsDialogOpen)
     End Sub
 
 End Class

@@ -19,7 +19,7 @@ Public Class StartTests
             Dim form As Form = Global.Dialogs.My.MyProject.Forms.MainForm
             form.Show()
             Assert.True(Pump(Function() Feeds(form).Length = 2 AndAlso ItemTexts(Feeds(form)(1)).Contains("A story") AndAlso ItemTexts(Feeds(form)(0)).Contains("Notice item")))
-            Assert.Equal("Feed A", Feeds(form)(1)._session.Credentials.UserName)
+            Assert.Equal("Feed A", Feeds(form)(1)._session.Channel.Title)
             Assert.Equal(New Rectangle(40, 60, 260, 420), form.Bounds)
 
             form.Left = 100
