@@ -21,7 +21,7 @@ Public Class AppBarForm
                             ' Right 250 give a width of 250.
                             My.Forms.MainForm.Location = New Point(AppBarModule.Manager.GetDockRect.Left, AppBarModule.Manager.GetDockRect.Top)
                             My.Forms.MainForm.Size = New Size(AppBarModule.Manager.GetDockRect.Right - AppBarModule.Manager.GetDockRect.Left, AppBarModule.Manager.GetDockRect.Bottom - AppBarModule.Manager.GetDockRect.Top)
-                            My.Forms.MainForm.SyncHoverWindow()
+                            My.Forms.MainForm.SyncBackgroundForm()
                         Case 2 'ABN_FULLSCREENAPP
                         Case 3 'ABN_WINDOWARRANGE
                     End Select

@@ -27,7 +27,7 @@ Partial Public Class MainForm
             _backgroundForm = Nothing
         End If
         If _dockForm IsNot Nothing Then
-            _dockForm.Owner = CType(Nothing, Form)
+            _dockForm.Owner = Nothing
             _dockForm.Close()
             _dockForm.Dispose()
             _dockForm = Nothing
@@ -51,8 +51,8 @@ Partial Public Class MainForm
                         ' with Width 227, _origin.X 5 and e.X 100 the width would be 132, so newX
                         ' becomes 227 + 5 - 150 = 82 and the width becomes 150.
                         If _origin.X < Me.Width / 2 Then
-                            If Me.Width - (newX - _origin.X) < 150 Then
-                                newX = Me.Width + _origin.X - 150
+                            If Me.Width - (newX - _origin.X) < MinWidth Then
+                                newX = Me.Width + _origin.X - MinWidth
                             End If
                             If Me.Width - (newX - _origin.X) > _maxWidth Then
                                 newX = Me.Width + _origin.X - _maxWidth
@@ -64,8 +64,8 @@ Partial Public Class MainForm
                         Else
                             ' A drag in the right half moves the right edge, with the same
                             ' 150.._maxWidth clamp applied to the new width.
-                            If Me.Width + (newX - _origin.X) < 150 Then
-                                newX = 150 - Me.Width + _origin.X
+                            If Me.Width + (newX - _origin.X) < MinWidth Then
+                                newX = MinWidth - Me.Width + _origin.X
                             End If
                             If Me.Width + (newX - _origin.X) > _maxWidth Then
                                 newX = _maxWidth - Me.Width + _origin.X
@@ -156,7 +156,7 @@ Partial Public Class MainForm
                 Else
                     Me.Cursor = Cursors.IBeam
                 End If
-            ElseIf e.X < 30 Then
+            ElseIf e.X < BorderWidth Then
                 ' No width handle is offered on the side that is docked, because that edge is
                 ' fixed to the screen edge.
                 If AppBarModule.Manager.GetDockSide() <> AppBarModule.DockSide.Left Then
@@ -164,7 +164,7 @@ Partial Public Class MainForm
                 Else
                     Me.Cursor = Cursors.IBeam
                 End If
-            ElseIf Me.Width - e.X < 30 Then
+            ElseIf Me.Width - e.X < BorderWidth Then
                 If AppBarModule.Manager.GetDockSide() <> AppBarModule.DockSide.Right Then
                     Me.Cursor = Cursors.SizeWE
                 Else
@@ -249,7 +249,7 @@ Partial Public Class MainForm
                             .Size = New System.Drawing.Size(AppBarModule.Manager.GetDockRect().Right - AppBarModule.Manager.GetDockRect().Left, AppBarModule.Manager.GetDockRect().Bottom - AppBarModule.Manager.GetDockRect().Top)
                         End With
                     End If
-                    _dockForm.Owner = CType(Nothing, Form)
+                    _dockForm.Owner = Nothing
                     _dockForm.Close()
                     _dockForm.Dispose()
                     _dockForm = Nothing
@@ -472,7 +472,7 @@ Partial Public Class MainForm
                 AddFeed(options, lastUpdate, beforeTitle, records)
             End If
         Next
-        UpdateLineColors()
+        UpdateMenuStates()
     End Sub
 
     ''' <summary>
@@ -481,7 +481,7 @@ Partial Public Class MainForm
     ''' fewer feeds. The last two are false only for index 0. These match the bounds in OnFeedMoveUp
     ''' and OnFeedMoveDown.
     ''' </summary>
-    Private Sub UpdateLineColors()
+    Private Sub UpdateMenuStates()
         Dim index As Integer = 0
         For index = 0 To _feeds.Length - 1
             _feeds(index).SetMenuState(index > 1 And _feeds.Length > 2, index > 0 And index < _feeds.Length - 1 And _feeds.Length > 2, index <> 0, index <> 0)
@@ -950,7 +950,7 @@ Partial Public Class MainForm
             Me.Height = pneFeed1.Top + feedHeight + pneBottom.Height + margin
         End If
         ' Every layout pass ends by copying the bounds to the background form.
-        SyncHoverWindow()
+        SyncBackgroundForm()
         Me.Refresh()
     End Sub
 
@@ -1205,7 +1205,7 @@ Partial Public Class MainForm
                             Try
                                 Dim records As AppGlobals.ArticleRecord() = {}
                                 AddFeed(options, lastUpdate, "", records)
-                                UpdateLineColors()
+                                UpdateMenuStates()
                             Catch ex As Exception
                                 Messages.ShowMessage("追加できません。" & vbCrLf & ex.Message, MsgBoxStyle.Critical, My.Application.Info.Title, 0)
                             End Try
@@ -1303,14 +1303,14 @@ Partial Public Class MainForm
             _feeds(index).SetSession(_feeds(index + 1)._session, False)
         Next
         RemoveLastFeed()
-        UpdateLineColors()
+        UpdateMenuStates()
     End Sub
 
     Private Sub OnFormBoundsChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
-        SyncHoverWindow()
+        SyncBackgroundForm()
     End Sub
 
-    Friend Sub SyncHoverWindow()
+    Friend Sub SyncBackgroundForm()
         If _backgroundForm IsNot Nothing Then
             With _backgroundForm
                 .Location = Me.Location
