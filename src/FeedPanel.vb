@@ -86,7 +86,7 @@ Public Class FeedPanel
     '*****************************************************
     '表示用のフィード名
     '*****************************************************
-    Private ReadOnly Property strFeedName_Es() As String
+    Private ReadOnly Property strFeedName() As String
         Get
             If _session.Options.IsTitleFixed Then
                 Return _session.Options.FixedTitle
@@ -146,7 +146,7 @@ Public Class FeedPanel
         Call DisabledAllControl()           'タイトルの読み込み中表示を行う
         '取得中表示がない場合
         If arrEntries.Length = 0 Then
-            Call SetEntriesDisableFrist(0, "読み取り中...", "", Date.MinValue, True)     'ダミーデータを追記
+            Call SetEntry(0, "読み取り中...", "", Date.MinValue, True)     'ダミーデータを追記
             blnIsFirstGet = True            '最初の取得処理中である状態を表す
             Call CalcHeight()               'コントロールの高さを計算
         Else
@@ -170,7 +170,7 @@ Public Class FeedPanel
     '*****************************************************
     '取得した項目を任意の位置に表示
     '*****************************************************
-    Private Sub SetEntriesDisableFrist(ByVal intIndex As Integer, ByVal strTitle As String, ByVal strUrl As String, ByVal dtmPostDate As Date, ByVal blnDummy As Boolean)
+    Private Sub SetEntry(ByVal intIndex As Integer, ByVal strTitle As String, ByVal strUrl As String, ByVal dtmPostDate As Date, ByVal blnDummy As Boolean)
         Dim blnIsDanger As Boolean = CheckDanger(strTitle)      '危険なWord
         ReDim Preserve arrEntries(intIndex)             '配列の行数を拡張し、項目を追加
         arrEntries(intIndex) = New FeedItemControl()    '一つの項目
@@ -222,8 +222,8 @@ Public Class FeedPanel
                 '条件:削除できない項目の場合
                 If Me.DeleteMenuItem.Enabled = False Then
                     Me._session.Status.KeepRetrying = False
-                    RaiseEvent [Error](Me, Me.strFeedName_Es & "を取得できません。")
-                ElseIf Messages.ShowMessage("フィードの読み込みができません。" & Chr(13) & Chr(10) & "このフィードを削除しますか？" & Chr(13) & Chr(10) & Chr(13) & Chr(10) & Me.strFeedName_Es, MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo, My.Application.Info.Title, 30) = MsgBoxResult.Yes Then
+                    RaiseEvent [Error](Me, Me.strFeedName & "を取得できません。")
+                ElseIf Messages.ShowMessage("フィードの読み込みができません。" & Chr(13) & Chr(10) & "このフィードを削除しますか？" & Chr(13) & Chr(10) & Chr(13) & Chr(10) & Me.strFeedName, MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo, My.Application.Info.Title, 30) = MsgBoxResult.Yes Then
                     Me._session.Status.KeepRetrying = False
                     RaiseEvent Delete(Me, e)               'この項目を削除する(その旨を呼び出し元に伝える)
                 Else
@@ -568,11 +568,11 @@ Public Class FeedPanel
             If strLinkUrl.IndexOf(AppGlobals.AmazonRedirectUrl) <> -1 Then
                 strLinkUrl = "<amazoncgi>" & strLinkUrl.Substring(strLinkUrl.IndexOf("?") + 1)
             End If
-            If strFeedUrl.Length > 100 Then
-                strFeedUrl = strFeedUrl.Substring(0, 97) & "..."
+            If strFeedUrl.Length > AppGlobals.ToolTipUrlMaxLength Then
+                strFeedUrl = strFeedUrl.Substring(0, AppGlobals.ToolTipUrlMaxLength - 3) & "..."
             End If
-            If strLinkUrl.Length > 100 Then
-                strLinkUrl = strLinkUrl.Substring(0, 97) & "..."
+            If strLinkUrl.Length > AppGlobals.ToolTipUrlMaxLength Then
+                strLinkUrl = strLinkUrl.Substring(0, AppGlobals.ToolTipUrlMaxLength - 3) & "..."
             End If
             tltTitle.SetToolTip(Me.lblTitle, strTitle & Chr(13) & Chr(10) & _
                                              "前回取得日時：" & strSubTitle & Chr(13) & Chr(10) & _
@@ -606,15 +606,15 @@ Public Class FeedPanel
         Try
             '条件:取得時にエラーが発生した場合
             If _session.Status.ErrorMessage <> "" Then
-                Call SetEntriesDisableFrist(0, _session.Status.ErrorMessage, "", _session.Status.LastFetch, True)     'エラーメッセージ
+                Call SetEntry(0, _session.Status.ErrorMessage, "", _session.Status.LastFetch, True)     'エラーメッセージ
                 Exit Try
             End If
 
             If _session.Items.Length = 0 Then                                    '表示する記事なし
-                Call SetEntriesDisableFrist(0, Now.ToString("yyyy/MM/dd(ddd) HH:mm:ss") & "以降のデータなし", "", _session.Status.LastFetch, True)
+                Call SetEntry(0, Now.ToString("yyyy/MM/dd(ddd) HH:mm:ss") & "以降のデータなし", "", _session.Status.LastFetch, True)
             Else                                                            '表示する記事あり
                 For i As Integer = 0 To _session.Items.Length - 1
-                    Call SetEntriesDisableFrist(i, _session.Items(i).Title, _session.Items(i).Link, _session.Items(i).Published, False)
+                    Call SetEntry(i, _session.Items(i).Title, _session.Items(i).Link, _session.Items(i).Published, False)
                 Next
             End If
         Catch ex As Exception
@@ -787,39 +787,39 @@ Public Class FeedPanel
             Dim oSettings As System.Xml.XmlReaderSettings = New System.Xml.XmlReaderSettings
             oSettings.DtdProcessing = System.Xml.DtdProcessing.Ignore
             oSettings.MaxCharactersFromEntities = 65536   'エンティティから展開する最大文字数
-            Dim vWorkVrMain_Vr_RssPsr As System.Xml.XmlReader = Nothing
+            Dim oReader As System.Xml.XmlReader = Nothing
             Dim strTempFile As String = ""
             Try
-                vWorkVrMain_Vr_RssPsr = System.Xml.XmlReader.Create(CStr(e.Argument), oSettings)
+                oReader = System.Xml.XmlReader.Create(CStr(e.Argument), oSettings)
             Catch ex As Exception        '直接読み込めない場合
                 System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls11 Or System.Net.SecurityProtocolType.Tls12
-                Dim strDate As String
+                Dim strXml As String
                 Using Client As System.Net.WebClient = New System.Net.WebClient()
                     Client.Headers("Accept") = "application/x-ms-application, image/jpeg, application/xaml+xml, image/gif, image/pjpeg, application/x-ms-xbap, application/x-shockwave-flash, application/vnd.ms-excel, application/vnd.ms-powerpoint, application/msword, */*"
                     Client.Headers("User-Agent") = "Mozilla/4.0 (compatible; MSIE 8.0; Windows NT 6.1; WOW64; Trident/4.0; SLCC2; .NET CLR 2.0.50727; .NET CLR 3.5.30729; .NET CLR 3.0.30729; Media Center PC 6.0; MDDC)"
                     '開く
                     Using Data As System.IO.Stream = Client.OpenRead(CStr(e.Argument))
                         Dim Reader As System.IO.StreamReader = New System.IO.StreamReader(Data, System.Text.Encoding.GetEncoding("UTF-8"))    'UTF-8
-                        strDate = Reader.ReadToEnd()
+                        strXml = Reader.ReadToEnd()
                         '閉じる
                         Reader.Close()
                     End Using
                 End Using
 
-                strDate = strDate.Replace(Chr(&H8), " "c)  '制御文字を空白に置換
-                strDate = strDate.Replace(Chr(&H1C), " "c)  '制御文字を空白に置換
+                strXml = strXml.Replace(Chr(&H8), " "c)  '制御文字を空白に置換
+                strXml = strXml.Replace(Chr(&H1C), " "c)  '制御文字を空白に置換
 
                 '一旦テンポラリに書き出しを行う
                 strTempFile = System.IO.Path.GetTempFileName()
                 Dim sw As New StreamWriter(strTempFile, False, System.Text.Encoding.GetEncoding("UTF-8"))
-                sw.Write(strDate)
+                sw.Write(strXml)
                 '閉じる
                 sw.Close()
 
                 'テンポラリを読み込み
-                vWorkVrMain_Vr_RssPsr = System.Xml.XmlReader.Create(strTempFile, oSettings)           '再度試す
+                oReader = System.Xml.XmlReader.Create(strTempFile, oSettings)           '再度試す
             End Try
-            With vWorkVrMain_Vr_RssPsr
+            With oReader
                 Dim blnIsAlreadyNewsSearch As Boolean = False
                 Dim blnIsFeedLink As Boolean     'フィードリンクかどうか
                 Dim strHtmlLink As String        'リンク
@@ -933,7 +933,7 @@ Public Class FeedPanel
                     End If
                 End Try
             End With
-            vWorkVrMain_Vr_RssPsr = Nothing
+            oReader = Nothing
         Catch ex As Exception
             _session.FetchError = ex.Message
         End Try
@@ -1127,7 +1127,7 @@ Public Class FeedPanel
                 End If
             End If
         Catch ex As Exception
-            Messages.ShowMessage(strFeedName_Es & Chr(13) & Chr(10) & Chr(13) & Chr(10) & ex.Message, MsgBoxStyle.Critical, My.Application.Info.Title, 30)
+            Messages.ShowMessage(strFeedName & Chr(13) & Chr(10) & Chr(13) & Chr(10) & ex.Message, MsgBoxStyle.Critical, My.Application.Info.Title, 30)
         End Try
         Call ShowEntries()          '表示を行う
 
@@ -1151,59 +1151,59 @@ Public Class FeedPanel
             Dim cur As AppGlobals.ArticleRecord = CType(p1, AppGlobals.ArticleRecord)    '時間は最新から並ぶ
             '日付が完全に一致している場合は、タイトルで比較
             If cur.Published = cmp.Published Then
-                Dim strCurTitle As String = ZeroHosei(cmp.Title)
-                Dim strCmpTitle As String = ZeroHosei(cur.Title)
-                Return New System.Collections.CaseInsensitiveComparer().Compare(strCurTitle, strCmpTitle)
+                Dim strCmpTitle As String = ZeroHosei(cmp.Title)
+                Dim strCurTitle As String = ZeroHosei(cur.Title)
+                Return New System.Collections.CaseInsensitiveComparer().Compare(strCmpTitle, strCurTitle)
             End If
             Return New System.Collections.CaseInsensitiveComparer().Compare(cur.Published, cmp.Published)
         End Function
 
         Private Function ZeroHosei(ByVal strTitle As String) As String
             Dim blnSuuji As Boolean = False
-            Dim intSpaceTop As Integer = -1            '数字の先頭
-            Dim intZeroTop As Integer = -1             '数字の末尾
+            Dim intDigitTop As Integer = -1            '数字の先頭
+            Dim intDigitEnd As Integer = -1             '数字の末尾
             Dim intPos As Integer = 0
             Do While True
                 blnSuuji = False
-                intSpaceTop = -1
-                intZeroTop = -1
+                intDigitTop = -1
+                intDigitEnd = -1
                 For i As Integer = intPos To strTitle.Length - 1
                     '条件:数字である場合
                     If Char.IsDigit(strTitle(i)) = True Then
                         If blnSuuji = False Then    '条件:前が数字ではない場合
-                            intSpaceTop = i         '数字の先頭
+                            intDigitTop = i         '数字の先頭
                             blnSuuji = True
                         End If
                     ElseIf blnSuuji = True Then     '前が数字な場合
-                        intZeroTop = i - 1         '前までを数字とする
+                        intDigitEnd = i - 1         '前までを数字とする
                         blnSuuji = False
                         Exit For
                     End If
                 Next
                 If blnSuuji = True Then             '末尾まで数字の場合
-                    intZeroTop = strTitle.Length - 1
+                    intDigitEnd = strTitle.Length - 1
                 End If
-                If intSpaceTop = -1 OrElse intZeroTop = -1 Then Exit Do '数字が無い場合
+                If intDigitTop = -1 OrElse intDigitEnd = -1 Then Exit Do '数字が無い場合
 
                 Dim strToku As String = ""                                  '数字の前の文字列
                 Dim strSuji As String = ""                                  '数字の部分
                 Dim strZero As String = ""                                  '数字の部分を整形したもの
                 Dim strKouro As String = ""                                 '数字の後ろの文字列
-                If intSpaceTop = 0 Then     '先頭が数字の場合
+                If intDigitTop = 0 Then     '先頭が数字の場合
                     strToku = ""
                 Else
-                    strToku = strTitle.Substring(0, intSpaceTop)
+                    strToku = strTitle.Substring(0, intDigitTop)
                 End If
-                If strTitle.Length > intZeroTop Then
-                    strSuji = strTitle.Substring(intSpaceTop, intZeroTop - intSpaceTop + 1)
+                If strTitle.Length > intDigitEnd Then
+                    strSuji = strTitle.Substring(intDigitTop, intDigitEnd - intDigitTop + 1)
                     If strSuji.Length < 10 Then   '32ビットで表せる
                         strZero = CInt(strSuji).ToString(New String("0"c, 0))
                     End If
                 End If
-                If intZeroTop = strTitle.Length - 1 Then   '条件:末尾が数字の場合
+                If intDigitEnd = strTitle.Length - 1 Then   '条件:末尾が数字の場合
                     strKouro = ""
                 Else
-                    strKouro = strTitle.Substring(intZeroTop + 1)    '数字の後ろの文字列
+                    strKouro = strTitle.Substring(intDigitEnd + 1)    '数字の後ろの文字列
                 End If
 
                 strTitle = strToku & strZero & strKouro
