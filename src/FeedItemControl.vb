@@ -15,7 +15,7 @@ Public Class FeedItemControl
     ''' <summary>
     ''' Subtracted from the text width along with m_dotWidth; at 0 the text area is Width - 15.
     ''' </summary>
-    Private Const m_dotHeight As Integer = 0
+    Private Const m_rightMargin As Integer = 0
 
 #End Region
 
@@ -24,14 +24,14 @@ Public Class FeedItemControl
     Private m_text As String
     Private m_url As String
     Private m_datetime As DateTime
-    Private m_outofrange As Boolean
-    Private m_IsReflesh As Boolean
+    Private m_wordWrap As Boolean
+    Private m_isBold As Boolean
     ''' <summary>
     ''' Hover flag: set while the mouse is over the hotspot, and it selects the hover colors in
     ''' Paint.
     ''' </summary>
-    Private m_IsNewItem As Boolean
-    Private m_FromReadLater As Boolean
+    Private m_isHover As Boolean
+    Private m_isDummy As Boolean
     Private m_hotspot As Rectangle
 
 #End Region
@@ -48,29 +48,29 @@ Public Class FeedItemControl
 #Region "関数定義/サブルーチン"
 
     'リセッター
-    Friend Sub SetItem(ByVal iText As String, ByVal iURL As String, ByVal iDateTime As DateTime, ByVal iOutOfRange As Boolean, ByVal iIsReflesh As Boolean, ByVal iFromReadLater As Boolean)
+    Friend Sub SetItem(ByVal iText As String, ByVal iURL As String, ByVal iDateTime As DateTime, ByVal iWordWrap As Boolean, ByVal iIsBold As Boolean, ByVal iIsDummy As Boolean)
         ' The height is recomputed after every change; empty text collapses the row to zero
         ' height.
         m_text = iText
         m_url = iURL
         m_datetime = iDateTime
-        m_outofrange = iOutOfRange
-        m_IsReflesh = iIsReflesh
-        m_FromReadLater = iFromReadLater
-        f_UpdateInternalProperty()
+        m_wordWrap = iWordWrap
+        m_isBold = iIsBold
+        m_isDummy = iIsDummy
+        f_UpdateToolTip()
         f_Set_Height()
     End Sub
 
     'リセッターサブメソッド
-    Private Sub f_UpdateInternalProperty()
+    Private Sub f_UpdateToolTip()
 
         'ツールチップの設定
         ToolTipControl.RemoveAll()
 
         ' RemoveAll runs first, so with ShowTipString off the row has no tooltip at all.
         If AppGlobals.ActiveTheme.ShowTipString Then
-            If m_FromReadLater Then
-                ' Read-later rows show only their text, with no date or link.
+            If m_isDummy Then
+                ' Dummy rows show only their text, with no date or link.
                 ToolTipControl.SetToolTip(Me, m_text)
             Else
                 Dim i_URL As String
@@ -100,11 +100,11 @@ Public Class FeedItemControl
         End If
     End Sub
 
-    Friend Sub SetState(ByVal iOutOfRange As Boolean, ByVal iIsReflesh As Boolean, Optional ByVal iIsNewItem As Boolean = False)
-        m_outofrange = iOutOfRange
-        m_IsReflesh = iIsReflesh
-        m_IsNewItem = iIsNewItem
-        f_UpdateInternalProperty()
+    Friend Sub SetState(ByVal iWordWrap As Boolean, ByVal iIsBold As Boolean, Optional ByVal iIsHover As Boolean = False)
+        m_wordWrap = iWordWrap
+        m_isBold = iIsBold
+        m_isHover = iIsHover
+        f_UpdateToolTip()
         f_Set_Height()
     End Sub
 
@@ -122,7 +122,7 @@ Public Class FeedItemControl
 
             'フォント取得
             Dim i_fnt As Font = Nothing
-            If m_FromReadLater Then
+            If m_isDummy Then
                 i_fnt = AppGlobals.ActiveTheme.NoLinkTextFont
             Else
                 i_fnt = AppGlobals.ActiveTheme.LinkTextFont
@@ -136,35 +136,34 @@ Public Class FeedItemControl
             Dim i_G As Graphics = Graphics.FromImage(i_Bmp)
 
             ' These flags must match the ones in Paint so that the measured height equals the
-            ' drawn height. Out-of-range rows wrap; the others stay on one line, trimmed at a
+            ' drawn height. Word-wrapped rows wrap; the others stay on one line, trimmed at a
             ' word.
-            If m_outofrange And Not m_FromReadLater Then
+            If m_wordWrap And Not m_isDummy Then
                 i_Sf.FormatFlags = StringFormatFlags.DisplayFormatControl Or StringFormatFlags.NoClip
             Else
                 i_Sf.FormatFlags = StringFormatFlags.DisplayFormatControl Or StringFormatFlags.NoWrap
                 i_Sf.Trimming = StringTrimming.EllipsisWord
             End If
-            ' Despite its name, this holds the measured text height.
-            Dim i_FullWidth As Integer = CInt(i_G.MeasureString(m_text, i_fnt, Me.Width - m_dotWidth - m_dotHeight, i_Sf).Height)
+            Dim i_Height As Integer = CInt(i_G.MeasureString(m_text, i_fnt, Me.Width - m_dotWidth - m_rightMargin, i_Sf).Height)
 
             i_Sf.Dispose()
             i_G.Dispose()
             i_Bmp.Dispose()
 
-            ' Read-later rows get no bottom margin; wrapped rows use their own margin.
-            If Not m_FromReadLater Then
-                If m_outofrange Then
+            ' Dummy rows get no bottom margin; wrapped rows use their own margin.
+            If Not m_isDummy Then
+                If m_wordWrap Then
 
                     '行数に応じて変更
-                    i_FullWidth = i_FullWidth + AppGlobals.ActiveTheme.FeedBottomMarginByWardrap
+                    i_Height = i_Height + AppGlobals.ActiveTheme.FeedBottomMarginByWardrap
                 Else
-                    i_FullWidth = i_FullWidth + AppGlobals.ActiveTheme.FeedBottomMargin
+                    i_Height = i_Height + AppGlobals.ActiveTheme.FeedBottomMargin
                 End If
             End If
             ' Assigning an unchanged Height causes no repaint, so Refresh forces one when new text
             ' or state leaves the size the same.
-            If Me.Height <> i_FullWidth Then
-                Me.Height = i_FullWidth
+            If Me.Height <> i_Height Then
+                Me.Height = i_Height
             Else
                 Me.Refresh()
             End If
@@ -185,14 +184,14 @@ Public Class FeedItemControl
             Dim i_Rct As New RectangleF(0, 0, Me.Width - 1, Me.Height - 1)
 
             'フォント取得
-            If m_FromReadLater Then
+            If m_isDummy Then
                 i_Fnt = AppGlobals.ActiveTheme.NoLinkTextFont
                 i_BrushFore = New SolidBrush(AppGlobals.ActiveTheme.NoLinkTextColor)
                 i_BrushBackground = New SolidBrush(AppGlobals.ActiveTheme.BackGroundColor)
             Else
                 i_Fnt = AppGlobals.ActiveTheme.LinkTextFont
-                If m_IsReflesh Then
-                    If m_IsNewItem Then
+                If m_isBold Then
+                    If m_isHover Then
                         i_BrushFore = New SolidBrush(AppGlobals.ActiveTheme.LinkTextBoldColorHover)
                         i_BrushBackground = New SolidBrush(AppGlobals.ActiveTheme.LinkTextBoldBackColorHover)
                     Else
@@ -200,7 +199,7 @@ Public Class FeedItemControl
                         i_BrushBackground = New SolidBrush(AppGlobals.ActiveTheme.LinkTextBoldBackColor)
                     End If
                 Else
-                    If m_IsNewItem Then
+                    If m_isHover Then
                         i_BrushFore = New SolidBrush(AppGlobals.ActiveTheme.LinkTextColorHover)
                     Else
                         i_BrushFore = New SolidBrush(AppGlobals.ActiveTheme.LinkTextColor)
@@ -212,11 +211,11 @@ Public Class FeedItemControl
             e.Graphics.FillRectangle(i_BrushBackground, i_Rct)
 
             ' The text starts after the dot column, at x = 15.
-            Dim i_Rct2 As New RectangleF(m_dotWidth, 0, Me.Width - m_dotWidth - m_dotHeight, Me.Height)
+            Dim i_Rct2 As New RectangleF(m_dotWidth, 0, Me.Width - m_dotWidth - m_rightMargin, Me.Height)
 
             'テキストの描画
             i_Sf = New StringFormat
-            If m_outofrange And Not m_FromReadLater Then
+            If m_wordWrap And Not m_isDummy Then
                 i_Sf.FormatFlags = StringFormatFlags.DisplayFormatControl Or StringFormatFlags.NoClip
             Else
                 i_Sf.FormatFlags = StringFormatFlags.DisplayFormatControl Or StringFormatFlags.NoWrap
@@ -225,7 +224,7 @@ Public Class FeedItemControl
             e.Graphics.DrawString(m_text, i_Fnt, i_BrushFore, i_Rct2, i_Sf)
 
             'ホットスポットの範囲取得
-            Dim i_StringSize As SizeF = e.Graphics.MeasureString(m_text, i_Fnt, Me.Width - m_dotWidth - m_dotHeight, i_Sf)
+            Dim i_StringSize As SizeF = e.Graphics.MeasureString(m_text, i_Fnt, Me.Width - m_dotWidth - m_rightMargin, i_Sf)
             ' The hotspot is rebuilt on every paint from the text as measured, spanning the dot
             ' plus the text; the mouse handlers use the last painted value.
             m_hotspot.X = 0
@@ -234,7 +233,7 @@ Public Class FeedItemControl
             m_hotspot.Height = CInt(i_StringSize.Height)
 
             'ドットの描画
-            If Not m_FromReadLater Then
+            If Not m_isDummy Then
                 ' The dot is centred on one font line, which is the first line of wrapped text.
                 e.Graphics.DrawImage(DotImages.Images.Item(0), 0, CInt((i_Fnt.Height - DotImages.Images.Item(0).Height) / 2))
             End If
@@ -269,14 +268,14 @@ Public Class FeedItemControl
 
     Private Sub FeedItemControl_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
         If m_url <> "" Then
-            If m_IsNewItem Then
+            If m_isHover Then
                 If e.X < m_hotspot.Left Or e.X > m_hotspot.Right Or e.Y < m_hotspot.Top Or e.Y > m_hotspot.Bottom Then
-                    m_IsNewItem = False
+                    m_isHover = False
                     Me.Cursor = Cursors.IBeam
                     Me.Refresh()
                 End If
             ElseIf e.X >= m_hotspot.Left And e.X <= m_hotspot.Right And e.Y >= m_hotspot.Top And e.Y <= m_hotspot.Bottom Then
-                m_IsNewItem = True
+                m_isHover = True
                 Me.Cursor = Cursors.Arrow
                 Me.Refresh()
             End If
@@ -287,8 +286,8 @@ Public Class FeedItemControl
     ''' MouseMove stops firing outside the control, so leaving it must clear the hover state here.
     ''' </summary>
     Private Sub FeedItemControl_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.MouseLeave
-        If m_IsNewItem Then
-            m_IsNewItem = False
+        If m_isHover Then
+            m_isHover = False
             Me.Cursor = Cursors.IBeam
             Me.Refresh()
         End If

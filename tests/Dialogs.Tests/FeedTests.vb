@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 4: fetching and showing feeds, and the rules the list rests on.
+''' Fetching and showing feeds, and the rules the list rests on.
 ''' </summary>
 Public Class FeedTests
 
@@ -134,7 +134,7 @@ Public Class FeedTests
     End Sub
 
     Private Shared Function Highlighted(ByVal feed As Global.Dialogs.FeedPanel) As Boolean()
-        Return Descendants(Of Global.Dialogs.FeedItemControl)(feed).OrderBy(Function(i) i.Top).Select(Function(i) CBool(GetField(i, "m_IsReflesh"))).ToArray()
+        Return Descendants(Of Global.Dialogs.FeedItemControl)(feed).OrderBy(Function(i) i.Top).Select(Function(i) CBool(GetField(i, "m_isBold"))).ToArray()
     End Function
 
 End Class
