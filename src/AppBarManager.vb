@@ -15,7 +15,7 @@ Public Class AppBarManager
     Private Declare Function SHAppBarMessage Lib "SHELL32.DLL" (ByVal dwMessage As Integer, ByRef pData As AppBarData) As Integer
 
     ' Returns a system metric.
-    Private Declare Function GetSystemmetric Lib "USER32.DLL" (ByVal nIndex As Integer) As Integer
+    Private Declare Function GetSystemMetrics Lib "USER32.DLL" (ByVal nIndex As Integer) As Integer
 
     ' ウィンドウの位置とサイズを変更する
     Private Declare Function MoveWindow Lib "USER32.DLL" (ByVal hWnd As IntPtr, ByVal X As Integer, ByVal Y As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal bRepaint As Boolean) As Boolean
@@ -45,8 +45,8 @@ Public Class AppBarManager
         ''' <summary>
         ''' Only Edge is set here. The other fields stay zero.
         ''' </summary>
-        Public Sub New(ByVal x As AppBarModule.DockSide)
-            Me.Edge = x
+        Public Sub New(ByVal edge As AppBarModule.DockSide)
+            Me.Edge = edge
         End Sub
     End Structure
 
@@ -93,16 +93,13 @@ Public Class AppBarManager
         ' Returns the working area of the monitor that contains the point. While docked, the shell
         ' has already removed the bar from that area.
         Dim pt As Point = New Point(X, Y)
-        Dim wavRect As AppBarModule.DockRect
+        Dim area As AppBarModule.DockRect
         ' Get the working area of the display where the point is located.
         ' (モニター)上の点が含まれる作業領域を取得する
-        wavRect.Left = Screen.GetWorkingArea(pt).Left
-        pt = New Point(X, Y)
-        wavRect.Top = Screen.GetWorkingArea(pt).Top
-        pt = New Point(X, Y)
-        wavRect.Right = Screen.GetWorkingArea(pt).Right
-        pt = New Point(X, Y)
-        wavRect.Bottom = Screen.GetWorkingArea(pt).Bottom
+        area.Left = Screen.GetWorkingArea(pt).Left
+        area.Top = Screen.GetWorkingArea(pt).Top
+        area.Right = Screen.GetWorkingArea(pt).Right
+        area.Bottom = Screen.GetWorkingArea(pt).Bottom
 
         ' When the working-area edge touches the bar, the bar width is added back. For example, a
         ' left bar from 0 to 200 with working-area Left 200 gives Left 0.
@@ -111,20 +108,20 @@ Public Class AppBarManager
             ' Dock状態なので、Dock状態から脱する場合を考慮する
             If GetDockSide() = AppBarModule.DockSide.Left Then
                 ' 左にdockしている場合に、モニター左端に位置しているなら
-                If wavRect.Left = barData.Bounds.Right Then
+                If area.Left = barData.Bounds.Right Then
                     ' dock時と非dock時の差分だけdockを外れた領域を加える
-                    wavRect.Left = wavRect.Left - (barData.Bounds.Right - barData.Bounds.Left)
+                    area.Left = area.Left - (barData.Bounds.Right - barData.Bounds.Left)
                 End If
             ElseIf GetDockSide() = AppBarModule.DockSide.Right Then
                 ' 右にdockしている場合に、モニター右端に位置しているなら
-                If wavRect.Right = barData.Bounds.Left Then
+                If area.Right = barData.Bounds.Left Then
                     ' dock時と非dock時の差分だけdockを外れた領域を加える
-                    wavRect.Right = wavRect.Right + (barData.Bounds.Right - barData.Bounds.Left)
+                    area.Right = area.Right + (barData.Bounds.Right - barData.Bounds.Left)
                 End If
             End If
         End If
 
-        Return wavRect
+        Return area
     End Function
 
     ''' <summary>
@@ -149,15 +146,14 @@ Public Class AppBarManager
     ''' <summary>
     ''' 枠を移動(位置は狂います)
     ''' </summary>
-    ''' <param name="X">幅の追加値</param>
-    Friend Sub ResizeDock(ByVal X As Integer)
-        ' X is the new width, not an amount added to it. The docked edge stays put: a left bar at
-        ' Left 0 with X 250 gets Right 250.
+    ''' <param name="width">新しい幅</param>
+    Friend Sub ResizeDock(ByVal width As Integer)
+        ' The docked edge stays put: a left bar at Left 0 with width 250 gets Right 250.
         Select Case barData.Edge
             Case AppBarModule.DockSide.Left
-                barData.Bounds.Right = barData.Bounds.Left + X
+                barData.Bounds.Right = barData.Bounds.Left + width
             Case AppBarModule.DockSide.Right
-                barData.Bounds.Left = barData.Bounds.Right - X
+                barData.Bounds.Left = barData.Bounds.Right - width
             Case Else
                 ShowMessage("err:不明なエラー", MsgBoxStyle.Critical, My.Application.Info.Title, 0)
         End Select
@@ -180,8 +176,8 @@ Public Class AppBarManager
     ''' 997は変換
     ''' </remarks>
     Friend Function GetDockSide() As AppBarModule.DockSide
-        ' 997 is the value of Floating, so this gives the same result as the cast.
-        If barData.Edge = 997 Then
+        ' This gives the same result as the cast.
+        If barData.Edge = AppBarModule.DockSide.Floating Then
             Return AppBarModule.DockSide.Floating
         End If
         Return CType(barData.Edge, AppBarModule.DockSide)
@@ -195,30 +191,30 @@ Public Class AppBarManager
     ''' Appbarモードを再設定する
     ''' </summary>
     Friend Sub RealignDock()
-        If barData.Edge = 997 Then
+        If barData.Edge = AppBarModule.DockSide.Floating Then
             Return
         End If
 
-        Dim currentsize As Integer
+        Dim width As Integer
         ' The current width is kept while the height and monitor are taken again.
-        currentsize = barData.Bounds.Right - barData.Bounds.Left
-        Dim uMonitor As AppBarModule.DockRect
+        width = barData.Bounds.Right - barData.Bounds.Left
+        Dim area As AppBarModule.DockRect
         ' The bar's center picks the monitor. Dividing by 2 gives a Double, and CInt rounds halves
         ' to even.
         Dim x As Integer = CInt((barData.Bounds.Left + barData.Bounds.Right) / 2)
         Dim y As Integer = CInt((barData.Bounds.Top + barData.Bounds.Bottom) / 2)
-        uMonitor = Me.GetDockArea(x, y)
+        area = Me.GetDockArea(x, y)
 
         ' The bar always spans the full working-area height.
-        barData.Bounds.Top = uMonitor.Top
-        barData.Bounds.Bottom = uMonitor.Bottom
+        barData.Bounds.Top = area.Top
+        barData.Bounds.Bottom = area.Bottom
         Select Case barData.Edge
             Case AppBarModule.DockSide.Left
-                barData.Bounds.Left = uMonitor.Left
-                barData.Bounds.Right = barData.Bounds.Left + currentsize
+                barData.Bounds.Left = area.Left
+                barData.Bounds.Right = barData.Bounds.Left + width
             Case AppBarModule.DockSide.Right
-                barData.Bounds.Right = uMonitor.Right
-                barData.Bounds.Left = uMonitor.Right - currentsize
+                barData.Bounds.Right = area.Right
+                barData.Bounds.Left = area.Right - width
             Case Else
                 ShowMessage("err:不明なエラー", MsgBoxStyle.Critical, My.Application.Info.Title, 0)
         End Select
@@ -230,8 +226,8 @@ Public Class AppBarManager
     ''' <summary>
     ''' dock状態を変更します(追加・削除)
     ''' </summary>
-    ''' <param name="bFolded">新APPBARState</param>
-    ''' <param name="t">表示位置</param>
+    ''' <param name="side">新APPBARState</param>
+    ''' <param name="rect">表示位置</param>
     ''' <remarks>
     ''' Appbar登録変更
     ''' 1. ABM_NEW/ABM_REMOVE メッセージで、AppBar の追加と削除を行う
@@ -241,9 +237,9 @@ Public Class AppBarManager
     '''   APPBARDATA.uCallbackMessage メンバが非ゼロであるか確認する
     ''' 4. システムに新規の位置を通知
     ''' </remarks>
-    Friend Sub Dock(ByVal bFolded As AppBarModule.DockSide, ByVal t As AppBarModule.DockRect)
+    Friend Sub Dock(ByVal side As AppBarModule.DockSide, ByVal rect As AppBarModule.DockRect)
         ' Any existing registration is removed first, so the window is never registered twice.
-        If barData.Edge <> 997 Then
+        If barData.Edge <> AppBarModule.DockSide.Floating Then
             '作成済みならいったん削除
             Undock()
         End If
@@ -256,22 +252,20 @@ Public Class AppBarManager
         '念のため構造体サイズ初期化
         barData.Size = Marshal.SizeOf(barData)
 
-        ' ABM_NEW (0) needs Size and CallbackMessage set beforehand. Its return value is not
+        ' ABM_NEW needs Size and CallbackMessage set beforehand. Its return value is not
         ' checked.
-        Dim state As Integer = SHAppBarMessage(0, barData)
+        SHAppBarMessage(AppBarMessage.[New], barData)
 
         '初期位置初期化
-        barData.Edge = bFolded
+        barData.Edge = side
         ' The shell may change this requested rectangle in QueryPos.
-        barData.Bounds.Top = t.Top
-        barData.Bounds.Bottom = t.Bottom
-        barData.Bounds.Left = t.Left
-        barData.Bounds.Right = t.Right
+        barData.Bounds.Top = rect.Top
+        barData.Bounds.Bottom = rect.Bottom
+        barData.Bounds.Left = rect.Left
+        barData.Bounds.Right = rect.Right
 
         SHAppBarMessage(AppBarMessage.QueryPos, barData)
         SHAppBarMessage(AppBarMessage.SetPos, barData)
-
-        barData.Edge = barData.Edge
 
         PumpMessages()
     End Sub
@@ -285,7 +279,7 @@ Public Class AppBarManager
         If barData.Edge = AppBarModule.DockSide.Floating Then
             Return
         End If
-        Dim state As Integer = SHAppBarMessage(AppBarMessage.Remove, barData)
+        SHAppBarMessage(AppBarMessage.Remove, barData)
         barData.Edge = AppBarModule.DockSide.Floating
         PumpMessages()
     End Sub
