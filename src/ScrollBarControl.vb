@@ -109,7 +109,7 @@ Partial Public Class ScrollBarControl
     End If
   End Sub
 
-  Private Sub u_f_Main_Vscroll_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pneScroll.MouseDown
+  Private Sub pneScroll_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pneScroll.MouseDown
     If e.Button = Windows.Forms.MouseButtons.Left Then
       ' This is the grab point, in thumb coordinates, that drag offsets are measured from.
       Me.mousePoint = e.Location
@@ -134,7 +134,7 @@ Partial Public Class ScrollBarControl
     End If
 
     Dim newTop As Integer
-    Dim Height As Integer
+    Dim moveRange As Integer        ' スクロール移動できる範囲
     Dim barTop As Integer ' スクロールバーの上辺
 
     ' e is in thumb coordinates, and the thumb moves on every Value change, so this offset is the
@@ -151,10 +151,10 @@ Partial Public Class ScrollBarControl
       newTop = Me.Height - Me.pneScroll.Height - 1
     End If
 
-    Height = Me.Height - Me.pneScroll.Height - 3
+    moveRange = Me.Height - Me.pneScroll.Height - 3
     barTop = newTop - 1
     ' / is floating-point in VB, so the ratio is not truncated before scaling.
-    Me.Value = CInt(barTop / Height * Me.Maximum)
+    Me.Value = CInt(barTop / moveRange * Me.Maximum)
   End Sub
 
   ''' <summary>
@@ -162,23 +162,23 @@ Partial Public Class ScrollBarControl
   ''' </summary>
   ''' <param name="Delta"></param>
   Friend Sub ScrollByDelta(ByVal Delta As Integer)
-    Dim K As Integer = 0
+    Dim newValue As Integer = 0
     ' Each wheel notch moves 30 units, whatever the size of Delta, and a negative Delta scrolls
     ' down. For example, Value 10 with Delta 120 gives -20, which is clamped to 0.
     If Delta < 0 Then
-      K = Me.Value + 30
+      newValue = Me.Value + 30
     Else
-      K = Me.Value - 30
+      newValue = Me.Value - 30
     End If
 
-    If K < 0 Then K = 0
-    If K > Me.Maximum Then K = Me.Maximum
+    If newValue < 0 Then newValue = 0
+    If newValue > Me.Maximum Then newValue = Me.Maximum
 
-    Me.Value = K
+    Me.Value = newValue
   End Sub
 
 
-  Private Sub pneScroll_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
+  Private Sub ScrollBarControl_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
     If e.Button = Windows.Forms.MouseButtons.Left Then
       If (Me.Maximum = 0) Then
         Exit Sub
@@ -193,17 +193,17 @@ Partial Public Class ScrollBarControl
     End If
   End Sub
 
-  Private Sub pneScroll_MouseWheel2(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pneScroll.MouseWheel
+  Private Sub pneScroll_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pneScroll.MouseWheel
     Call Me.ScrollByDelta(e.Delta)
 
   End Sub
 
-  Private Sub u_f_Main_Vscroll_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+  Private Sub ScrollBarControl_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
     ' Thumb size and travel depend on the control height, so both are recomputed on every resize.
     Call Me.UpdateBarPosition()
   End Sub
 
-  Private Sub u_f_Main_Vscroll_MouseEnter(sender As Object, e As EventArgs) Handles Me.MouseEnter
+  Private Sub ScrollBarControl_MouseEnter(sender As Object, e As EventArgs) Handles Me.MouseEnter
     If (Me.Maximum = 0) Then
       Exit Sub
     End If
@@ -211,7 +211,7 @@ Partial Public Class ScrollBarControl
 
   End Sub
 
-  Private Sub u_f_Main_Vscroll_MouseLeave(sender As Object, e As EventArgs) Handles Me.MouseLeave
+  Private Sub ScrollBarControl_MouseLeave(sender As Object, e As EventArgs) Handles Me.MouseLeave
     If (Me.Maximum = 0) Then
       Exit Sub
     End If
