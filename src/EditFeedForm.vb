@@ -36,20 +36,20 @@ Public Class EditFeedForm
         Me.OnlyBoldCheck.Enabled = Not Me.BoldStringBox.Text = ""
         Me.NormalFormatCheck.Enabled = Me.OnlyBoldCheck.Enabled And Me.OnlyBoldCheck.Checked
 
-        Dim enableFlg As Boolean = False
+        Dim hasEmptyField As Boolean = False
         If FixedTitleRadio.Checked = True AndAlso Me.TitleBox.Text = "" Then
-            enableFlg = True
+            hasEmptyField = True
         End If
 
         If Me.IntervalComboBox.Text = "" Then
-            enableFlg = True
+            hasEmptyField = True
         End If
 
         If Me.MaxCountComboBox.Text = "" Then
-            enableFlg = True
+            hasEmptyField = True
         End If
 
-        Me.btnOK.Enabled = Not enableFlg
+        Me.btnOK.Enabled = Not hasEmptyField
     End Sub
 
     Private Sub MaxCountComboBox_SelectedIndexChanged(sender As Object, e As EventArgs) Handles MaxCountComboBox.SelectedIndexChanged

@@ -14,10 +14,10 @@ Public Class FeedAddForm
     ''' Last list index that was a real choice. Picking a header or blank row jumps back to this
     ''' index.
     ''' </summary>
-    Dim _lastsindex As Integer = -1
+    Dim _lastIndex As Integer = -1
 
-    Private Sub d_AddFeed_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Call SetCouboBoxItem()
+    Private Sub FeedAddForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Call SetComboBoxItems()
         Call UpdateStatus()
     End Sub
 
@@ -26,11 +26,11 @@ Public Class FeedAddForm
     ''' interval and item count. Runs under _updating, so filling the controls raises no handler
     ''' work. Load calls UpdateStatus right after.
     ''' </summary>
-    Private Sub SetCouboBoxItem()
+    Private Sub SetComboBoxItems()
         _updating = True
         With CboList
             ' Read before Clear, because Clear drops the selection back to -1.
-            Dim tmpindex As Integer = .SelectedIndex
+            Dim oldIndex As Integer = .SelectedIndex
             .Items.Clear()
             ' Index 1 must stay the custom entry. txtUrl_TextChanged selects index 1 by number, so
             ' an item added above it would break custom input. Rows with an empty URL are headers
@@ -194,11 +194,11 @@ Public Class FeedAddForm
             Try
                 ' If the old index is out of range for the new list, the exception is thrown away
                 ' and the list keeps no selection (-1).
-                .SelectedIndex = tmpindex
+                .SelectedIndex = oldIndex
             Catch ex As Exception
             End Try
             ' Gives the first header click an index to go back to.
-            _lastsindex = .SelectedIndex
+            _lastIndex = .SelectedIndex
         End With
         ' Both defaults must match a value in the designer's item list for these drop-down-only
         ' boxes, or no item gets selected.
@@ -215,27 +215,27 @@ Public Class FeedAddForm
 
         ' ToString shows only the Caption, so the URL of the chosen row is read from the FeedEntry
         ' itself.
-        Dim itemval As FeedEntry = CType(CboList.SelectedItem, FeedEntry)
+        Dim entry As FeedEntry = CType(CboList.SelectedItem, FeedEntry)
         ' "CUSTOM" marks the custom-input row. It clears the box so the user can type an address.
-        If (itemval.Url = "CUSTOM") Then
+        If (entry.Url = "CUSTOM") Then
             TxtUrl.Text = ""
-        ElseIf (itemval.Url <> "") Then
+        ElseIf (entry.Url <> "") Then
             ' Done while _updating is True, so txtUrl_TextChanged does not switch the list to the
             ' custom entry.
-            TxtUrl.Text = itemval.Url
+            TxtUrl.Text = entry.Url
         Else
             ' Headers and blank rows can't be chosen, so the list goes back to the last real
             ' entry. The SelectedIndexChanged event raised by this is ignored because _updating is
             ' set.
             Try
                 'XP の場合、キータッチしてないので初期設定アイテムが決まらないため、例外発生する
-                CboList.SelectedIndex = _lastsindex
+                CboList.SelectedIndex = _lastIndex
             Catch ex As Exception
             End Try
         End If
         ' Stores the index that is actually shown, which may be the restored one and not the row
         ' clicked.
-        _lastsindex = CboList.SelectedIndex
+        _lastIndex = CboList.SelectedIndex
         _updating = False
         ' Called after _updating is cleared so OK follows the new URL.
         Call UpdateStatus()
@@ -276,7 +276,7 @@ Public Class FeedAddForm
             CboList.SelectedIndex = 1
         End If
         ' A header click then goes back to the custom entry that the typed address belongs to.
-        _lastsindex = CboList.SelectedIndex
+        _lastIndex = CboList.SelectedIndex
         _updating = False
         Call UpdateStatus()
     End Sub
@@ -300,26 +300,25 @@ Public Class FeedAddForm
         ' The format option only applies when the "only highlighted" filter is both enabled and
         ' checked.
         ChkOnlyBoldFormatIsNormal.Enabled = (ChkOnlyBold.Enabled = True) And (ChkOnlyBold.Checked = True)
-        ' Despite its name, this is True when any required field is empty.
-        Dim btnokvisible As Boolean = False
+        Dim hasEmptyField As Boolean = False
         If (TxtUrl.Text = "") Then
-            btnokvisible = True
+            hasEmptyField = True
         End If
         If (RbnTitleFix.Checked = True) Then
             ' The title is needed only in fixed mode. In auto mode the text box is disabled and
             ' its content is not checked.
             If (TxtTitle.Text = "") Then
-                btnokvisible = True
+                hasEmptyField = True
             End If
         End If
         If (CboTime.Text = "") Then
-            btnokvisible = True
+            hasEmptyField = True
         End If
         If (CboMaxCount.Text = "") Then
-            btnokvisible = True
+            hasEmptyField = True
         End If
         ' OK is enabled only when no required field was found empty.
-        btnOK.Enabled = btnokvisible = False
+        btnOK.Enabled = hasEmptyField = False
     End Sub
 
     Private Sub cboMaxCount_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CboMaxCount.SelectedIndexChanged
@@ -330,10 +329,9 @@ Public Class FeedAddForm
     End Sub
 
     ''' <summary>
-    ''' Wired to the highlight text box. It refreshes the two checkboxes that depend on that text
-    ''' being non-empty.
+    ''' Refreshes the two checkboxes that depend on the highlight text being non-empty.
     ''' </summary>
-    Private Sub txtHideString_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtBoldString.TextChanged
+    Private Sub txtBoldString_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtBoldString.TextChanged
         If (_updating = True) Then
             Exit Sub
         End If
@@ -399,9 +397,9 @@ Public Class FeedAddForm
         Public Overrides Function ToString() As String
             Return Caption
         End Function
-        Friend Sub New(ByVal ptext As String, ByVal pvalue As String)
-            Caption = ptext
-            Url = pvalue
+        Friend Sub New(ByVal caption As String, ByVal url As String)
+            Me.Caption = caption
+            Me.Url = url
         End Sub
     End Structure
 

@@ -1,7 +1,7 @@
 Public Class MessageBoxForm
 
     '自動クローズ用のカウントダウンイベントハンドラー。
-    Private Sub timClose_Tick(sender As Object, e As EventArgs) Handles CloseTimer.Tick
+    Private Sub CloseTimer_Tick(sender As Object, e As EventArgs) Handles CloseTimer.Tick
         ' Counts down one step per second, closing on the tick after Value reaches 0; from 30 that
         ' is about 31 seconds.
         If CloseProgressBar.Value <= 0 Then
@@ -12,7 +12,7 @@ Public Class MessageBoxForm
     End Sub
 
     'フォームの終了直前処理
-    Private Sub D_MsgBox_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub MessageBoxForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' Stops further Ticks from calling Close again while closing.
         CloseTimer.Enabled = False
 
@@ -32,7 +32,7 @@ Public Class MessageBoxForm
         Dim g As Graphics = Graphics.FromImage(bmp)
         Dim sf As New StringFormat()
         ' Wrapping at 500 pixels keeps the width at most 500, so long text grows in height.
-        Dim sizi As SizeF = g.MeasureString(
+        Dim textSize As SizeF = g.MeasureString(
             Me.MessageLabel.Text, Me.MessageLabel.Font, 500, sf)
 
         'リソースを解放する
@@ -43,21 +43,21 @@ Public Class MessageBoxForm
         Dim minWidth As Integer = 100
         Dim minHeight As Integer = Me.IconPictureBox.Height
 
-        If CInt(sizi.Width) < 500 Then
-            Me.Width = Me.MessageLabel.Left + Math.Max(minWidth, CInt(sizi.Width)) + (Me.Width - Me.MessageLabel.Right)
+        If CInt(textSize.Width) < 500 Then
+            Me.Width = Me.MessageLabel.Left + Math.Max(minWidth, CInt(textSize.Width)) + (Me.Width - Me.MessageLabel.Right)
         Else
             Me.Width = Me.MessageLabel.Left + 500 + (Me.Width - Me.MessageLabel.Right)
         End If
 
-        If CInt(sizi.Height) < 500 Then
+        If CInt(textSize.Height) < 500 Then
             ' Keeps the label's top offset and the strip from the OK button down, with height at
             ' least the icon's.
-            Me.Height = Me.MessageLabel.Top + Math.Max(minHeight, CInt(sizi.Height)) + 50 + (Me.Height - Me.OkButton.Top)
+            Me.Height = Me.MessageLabel.Top + Math.Max(minHeight, CInt(textSize.Height)) + 50 + (Me.Height - Me.OkButton.Top)
         Else
             Me.Height = 550 + (Me.Height - Me.OkButton.Top)
         End If
     End Sub
 
-    Private Sub d_MsgBox_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub MessageBoxForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
     End Sub
 End Class

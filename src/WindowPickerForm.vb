@@ -3,22 +3,22 @@ Imports System.Runtime.InteropServices
 
 Public Class WindowPickerForm
     <DllImport("user32", EntryPoint:="SetParent")>
-    Private Shared Function SetParent(ByVal p0 As System.IntPtr, ByVal p1 As System.IntPtr) As IntPtr
+    Private Shared Function SetParent(ByVal hWndChild As System.IntPtr, ByVal hWndNewParent As System.IntPtr) As IntPtr
     End Function
 
     <DllImport("user32.dll", EntryPoint:="GetParent", ExactSpelling:=True, CharSet:=CharSet.Auto)>
     Public Shared Function GetParent(ByVal hWnd As IntPtr) As IntPtr
     End Function
     <DllImport("user32.dll", EntryPoint:="GetWindowRect", CharSet:=CharSet.Auto)>
-    Friend Shared Function GetWindowRect(ByVal p0 As System.IntPtr, ByRef p1 As WindowRect) As Boolean
+    Friend Shared Function GetWindowRect(ByVal hWnd As System.IntPtr, ByRef rect As WindowRect) As Boolean
     End Function
     <DllImport("User32.dll", EntryPoint:="PrintWindow")>
-    Friend Shared Function PrintWindow(p0 As IntPtr, p1 As IntPtr, p2 As Integer) As Boolean
+    Friend Shared Function PrintWindow(hWnd As IntPtr, hdc As IntPtr, flags As Integer) As Boolean
     End Function
 
     Private Delegate Function EnumWindowsProc(hWnd As IntPtr, lParam As Integer) As Boolean
     <DllImport("USER32.DLL", EntryPoint:="EnumWindows", CharSet:=CharSet.Auto)>
-    Private Shared Function EnumWindows(p0 As EnumWindowsProc, p1 As Integer) As Integer
+    Private Shared Function EnumWindows(callback As EnumWindowsProc, lParam As Integer) As Integer
     End Function
     Private Declare Auto Function GetWindowText Lib "user32.dll" Alias "GetWindowText" (ByVal hWnd As IntPtr, ByVal lpString As System.Text.StringBuilder, ByVal nMaxCount As Integer) As Integer
     Private Declare Auto Function GetWindowTextLength Lib "user32.dll" Alias "GetWindowTextLength" (ByVal hWnd As IntPtr) As Integer
@@ -44,23 +44,23 @@ Public Class WindowPickerForm
     ''' closes.
     ''' </summary>
     Friend _selectedHandle As IntPtr = IntPtr.Zero
-    Private bg_dark As Windows.Forms.Form = Nothing
-    Private capturedProcess As Collection
-    Private selectedWinIdx As String = ""
+    Private darkBackdrop As Windows.Forms.Form = Nothing
+    Private capturedWindows As Collection
+    Private hoveredName As String = ""
 
     Public Sub New()
         InitializeComponent()
     End Sub
 
-    Private Sub d_window_Click(sender As Object, e As EventArgs) Handles Me.Click
+    Private Sub WindowPickerForm_Click(sender As Object, e As EventArgs) Handles Me.Click
         Me.Close()
     End Sub
 
-    Private Sub d_window_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        bg_dark.Close()
-        bg_dark.Dispose()
-        bg_dark = Nothing
-        capturedProcess = Nothing
+    Private Sub WindowPickerForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        darkBackdrop.Close()
+        darkBackdrop.Dispose()
+        darkBackdrop = Nothing
+        capturedWindows = Nothing
         ' A PictureBox does not dispose its Image, so the full-size thumbnails are released here.
         For Each thumbnail As PictureBox In Me.Controls.OfType(Of PictureBox)()
             Dim thumbnailImage As Image = thumbnail.Image
@@ -69,19 +69,19 @@ Public Class WindowPickerForm
         Next
     End Sub
 
-    Private Sub d_window_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub WindowPickerForm_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
             Me.Close()
         End If
     End Sub
 
-    Private Sub d_window_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub WindowPickerForm_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
             ' The dialog's Pink background is its TransparencyKey, so this half-opaque black form
             ' shows through around the thumbnails. Clicks on those transparent areas reach this
             ' form, which also closes the dialog.
-            bg_dark = New Windows.Forms.Form
-            With bg_dark
+            darkBackdrop = New Windows.Forms.Form
+            With darkBackdrop
                 .BackColor = Color.Black
                 .Opacity = 0.5
                 .ShowInTaskbar = False
@@ -90,22 +90,22 @@ Public Class WindowPickerForm
                 .StartPosition = Windows.Forms.FormStartPosition.CenterScreen
                 .TopMost = True
                 .Show()
-                AddHandler .Click, AddressOf d_bg_dark_click
+                AddHandler .Click, AddressOf DarkBackdrop_Click
             End With
         Catch ex As Exception
         End Try
 
-        capturedProcess = New Collection
+        capturedWindows = New Collection
 
         ' The delegate is held in a local so it stays alive for the whole synchronous EnumWindows
         ' call.
-        Dim callBackPtr As New EnumWindowsProc(AddressOf p_EnumWinProc)
+        Dim callBackPtr As New EnumWindowsProc(AddressOf EnumWindowProc)
         EnumWindows(callBackPtr, 0)
 
         ' Collection indexes start at 1. k becomes the thumbnail's Name, which the mouse handlers
         ' parse back to find the handle.
-        For k As Integer = 1 To capturedProcess.Count
-            Dim hWnd = CType(capturedProcess(k), System.IntPtr)
+        For k As Integer = 1 To capturedWindows.Count
+            Dim hWnd = CType(capturedWindows(k), System.IntPtr)
             Dim r As WindowRect
             GetWindowRect(hWnd, r)
             Dim tBitmap As New Bitmap(r.Right - r.Left, r.Bottom - r.Top)
@@ -127,28 +127,28 @@ Public Class WindowPickerForm
             tPictureBox.Image = tBitmap
             tPictureBox.Visible = True
             Me.Controls.Add(tPictureBox)
-            AddHandler tPictureBox.MouseDown, AddressOf d_MouseDownPic
-            AddHandler tPictureBox.MouseEnter, AddressOf d_MouseEnter
-            AddHandler tPictureBox.MouseLeave, AddressOf d_MouseLeave
-            AddHandler tPictureBox.Paint, AddressOf d_Paint
+            AddHandler tPictureBox.MouseDown, AddressOf Thumbnail_MouseDown
+            AddHandler tPictureBox.MouseEnter, AddressOf Thumbnail_MouseEnter
+            AddHandler tPictureBox.MouseLeave, AddressOf Thumbnail_MouseLeave
+            AddHandler tPictureBox.Paint, AddressOf Thumbnail_Paint
         Next
     End Sub
 
-    Private Sub d_bg_dark_click(sender As Object, e As EventArgs)
+    Private Sub DarkBackdrop_Click(sender As Object, e As EventArgs)
         Me.Close()
     End Sub
 
-    Private Sub d_MouseDownPic(ByVal sender As Object, ByVal e As EventArgs)
-        _selectedHandle = CType(capturedProcess(CInt(CType(sender, PictureBox).Name)), System.IntPtr)
+    Private Sub Thumbnail_MouseDown(ByVal sender As Object, ByVal e As EventArgs)
+        _selectedHandle = CType(capturedWindows(CInt(CType(sender, PictureBox).Name)), System.IntPtr)
         Me.Close()
     End Sub
 
-    Private Sub d_MouseEnter(sender As Object, e As EventArgs)
+    Private Sub Thumbnail_MouseEnter(sender As Object, e As EventArgs)
         Dim p As PictureBox = CType(sender, PictureBox)
-        selectedWinIdx = p.Name
-        ' Repainting lets d_Paint draw the outline for the hovered thumbnail.
+        hoveredName = p.Name
+        ' Repainting lets Thumbnail_Paint draw the outline for the hovered thumbnail.
         p.Refresh()
-        Dim hWnd = CType(capturedProcess(CInt(p.Name)), System.IntPtr)
+        Dim hWnd = CType(capturedWindows(CInt(p.Name)), System.IntPtr)
         Dim length As Integer = GetWindowTextLength(hWnd)
         ' One extra character leaves room for the terminating null.
         Dim text As New StringBuilder(length + 1)
@@ -158,18 +158,18 @@ Public Class WindowPickerForm
         LabelTitle.Text = text.ToString
     End Sub
 
-    Private Sub d_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub Thumbnail_MouseLeave(sender As Object, e As EventArgs)
         Dim p As PictureBox = CType(sender, PictureBox)
-        selectedWinIdx = ""
+        hoveredName = ""
         p.Refresh()
         LabelTitle.Text = ""
     End Sub
 
-    Private Sub d_Paint(sender As Object, e As PaintEventArgs)
+    Private Sub Thumbnail_Paint(sender As Object, e As PaintEventArgs)
         Dim p As PictureBox = CType(sender, PictureBox)
-        ' selectedWinIdx holds the Name of the hovered thumbnail, or "" when none is hovered, so
+        ' hoveredName holds the Name of the hovered thumbnail, or "" when none is hovered, so
         ' only one box is outlined.
-        Dim isSelected As Boolean = p.Name = selectedWinIdx
+        Dim isSelected As Boolean = p.Name = hoveredName
         If isSelected = False Then Exit Sub
         Dim gRectangle As New RectangleF(0, 0, p.Width - 1, p.Height - 1)
         Dim StartColor As Color = Color.FromArgb(79, 92, 108)
@@ -183,43 +183,43 @@ Public Class WindowPickerForm
     End Sub
 
 
-    Private Function p_EnumWinProc(hWnd As System.IntPtr, ByVal lParam As Integer) As Boolean
+    Private Function EnumWindowProc(hWnd As System.IntPtr, ByVal lParam As Integer) As Boolean
         ' A zero handle returns False, which ends EnumWindows early. Every other handle returns
         ' True so enumeration continues.
         If hWnd = IntPtr.Zero Then Return False
-        Dim isNotExp As Boolean = False
-        Dim extededStyle As Integer
+        Dim isExcluded As Boolean = False
+        Dim style As Integer
         '///////////////////////////////////////////////////////////////////
-        Dim b_Parent As IntPtr = IntPtr.Zero    'if window has parent, find the top parent window of it.
+        Dim parent As IntPtr = IntPtr.Zero    'if window has parent, find the top parent window of it.
         ' Climbs until GetParent returns zero, so a handle is replaced by its top ancestor.
         ' Several handles can therefore resolve to the same window.
         While True
-            b_Parent = GetParent(hWnd)
-            If b_Parent = IntPtr.Zero Then Exit While
-            hWnd = b_Parent
+            parent = GetParent(hWnd)
+            If parent = IntPtr.Zero Then Exit While
+            hWnd = parent
         End While
         '////////////////////////////////////////////////////////////////////
 
 
-        extededStyle = GetWindowLong(hWnd, GWL_STYLE)
+        style = GetWindowLong(hWnd, GWL_STYLE)
         ' Both the minimize-box and the visible style bits are required, so windows lacking a
         ' minimize box are skipped.
-        If (extededStyle And WS_MINIMIZEBOX) <> WS_MINIMIZEBOX OrElse (extededStyle And WS_VISIBLE) <> WS_VISIBLE Then
-            isNotExp = True
+        If (style And WS_MINIMIZEBOX) <> WS_MINIMIZEBOX OrElse (style And WS_VISIBLE) <> WS_VISIBLE Then
+            isExcluded = True
         End If
-        If isNotExp = False Then
+        If isExcluded = False Then
             Dim r As New WindowRect
             GetWindowRect(hWnd, r)
             ' Windows 32 pixels or less in width or height are skipped.
             If (r.Right - r.Left) <= 32 OrElse (r.Bottom - r.Top) <= 32 Then
-                isNotExp = True
+                isExcluded = True
             End If
         End If
-        If isNotExp = False Then
+        If isExcluded = False Then
             Try
                 ' The key is built from the handle, so adding the same window a second time
                 ' throws. The empty Catch skips that duplicate, leaving each window listed once.
-                capturedProcess.Add(hWnd, "KEY_" + hWnd.ToInt32.ToString)
+                capturedWindows.Add(hWnd, "KEY_" + hWnd.ToInt32.ToString)
             Catch ex As Exception
             End Try
         End If
