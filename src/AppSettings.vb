@@ -26,11 +26,11 @@ Public Class AppSettings
         TopMost = (Integer.Parse(GetSetting(AssemblyName, "state", "TopMost", "0")) = 1)
         Width = Integer.Parse(GetSetting(AssemblyName, "state\main", "Width", "300"))
         Height = Integer.Parse(GetSetting(AssemblyName, "state\main", "Height", "300"))
-        Left = Integer.Parse(GetSetting(AssemblyName, "state\main", "Left", "0").ToString())
+        Left = Integer.Parse(GetSetting(AssemblyName, "state\main", "Left", "0"))
         Top = Integer.Parse(GetSetting(AssemblyName, "state\main", "Top", "0"))
 
         ' The number is cast to DockSide without a range check, so any stored integer is accepted.
-        AppMode = CType(Integer.Parse(GetSetting(My.Application.Info.AssemblyName, "state\main", "AppMode", CInt(AppBarModule.DockSide.Floating).ToString())), AppBarModule.DockSide)
+        AppMode = CType(Integer.Parse(GetSetting(AssemblyName, "state\main", "AppMode", CInt(AppBarModule.DockSide.Floating).ToString())), AppBarModule.DockSide)
     End Sub
 
     ''' <summary>

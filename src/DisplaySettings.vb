@@ -75,7 +75,7 @@ Public Class DisplaySettings
     ' Every stored value goes through Integer.Parse or Single.Parse with no catch. One non-numeric
     ' entry makes the load throw, and so does the constructor. Any number other than 1 loads as
     ' False.
-    Me.FormHeightTypeIsAuto = Integer.Parse(GetSetting(appName, sectionName, "FormHeightTypeIsAuto", "1").ToString) = 1  ' フォームの高さ（フィード数固定）
+    Me.FormHeightTypeIsAuto = Integer.Parse(GetSetting(appName, sectionName, "FormHeightTypeIsAuto", "1")) = 1  ' フォームの高さ（フィード数固定）
     Me.Opacity = Integer.Parse(GetSetting(appName, sectionName, "Opacity", "100"))  ' 透明度
 
 
@@ -146,7 +146,7 @@ Public Class DisplaySettings
     Dim sectionName As String = "option"
     ' Booleans are written as "1" and "0", the only forms LoadSettings maps back to True and
     ' False.
-    SaveSetting(appName, sectionName, "FormHeightTypeIsAuto", CStr(IIf(Me.FormHeightTypeIsAuto, "1", "0")).ToString)
+    SaveSetting(appName, sectionName, "FormHeightTypeIsAuto", CStr(IIf(Me.FormHeightTypeIsAuto, "1", "0")))
     SaveSetting(appName, sectionName, "Opacity", Me.Opacity.ToString)
 
     SaveSetting(appName, sectionName, "BorderColor", Me.BorderColor.ToArgb.ToString)
@@ -166,8 +166,8 @@ Public Class DisplaySettings
     ' SizeInPoints, not Size, keeps the saved number in the unit the loader builds the font with.
     Dim titleFontSize As Single = Me.TitleTextFont.SizeInPoints
     SaveSetting(appName, sectionName, "TitleTextFontName", titleFontName)  ' フォントネーム
-    SaveSetting(appName, sectionName, "TitleTextFontBold", CStr(IIf(titleFontBold, "1", "0")).ToString)  ' 太字TrueFalse
-    SaveSetting(appName, sectionName, "TitleTextFontItalic", CStr(IIf(titleFontItalic, "1", "0")).ToString)  ' イタリックTrueFalse
+    SaveSetting(appName, sectionName, "TitleTextFontBold", CStr(IIf(titleFontBold, "1", "0")))  ' 太字TrueFalse
+    SaveSetting(appName, sectionName, "TitleTextFontItalic", CStr(IIf(titleFontItalic, "1", "0")))  ' イタリックTrueFalse
     ' Single.ToString and Single.Parse both follow the current culture. A fractional size such as
     ' 10.5 reads back only under the same decimal separator.
     SaveSetting(appName, sectionName, "TitleTextFontSize", titleFontSize.ToString)  ' フォントサイズ
@@ -183,8 +183,8 @@ Public Class DisplaySettings
     Dim linkFontItalic As Boolean = (Me.LinkTextFont.Style And FontStyle.Italic) = FontStyle.Italic
     Dim linkFontSize As Single = Me.LinkTextFont.SizeInPoints
     SaveSetting(appName, sectionName, "LinkTextFontName", linkFontName)  ' フォントネーム
-    SaveSetting(appName, sectionName, "LinkTextFontBold", CStr(IIf(linkFontBold, "1", "0")).ToString)  ' 太字TrueFalse
-    SaveSetting(appName, sectionName, "LinkTextFontItalic", CStr(IIf(linkFontItalic, "1", "0")).ToString)  ' イタリックTrueFalse
+    SaveSetting(appName, sectionName, "LinkTextFontBold", CStr(IIf(linkFontBold, "1", "0")))  ' 太字TrueFalse
+    SaveSetting(appName, sectionName, "LinkTextFontItalic", CStr(IIf(linkFontItalic, "1", "0")))  ' イタリックTrueFalse
     SaveSetting(appName, sectionName, "LinkTextFontSize", linkFontSize.ToString)  ' フォントサイズ
 
 
@@ -194,8 +194,8 @@ Public Class DisplaySettings
     Dim noLinkFontItalic As Boolean = (Me.NoLinkTextFont.Style And FontStyle.Italic) = FontStyle.Italic
     Dim noLinkFontSize As Single = Me.NoLinkTextFont.SizeInPoints
     SaveSetting(appName, sectionName, "NoLinkTextFontName", noLinkFontName)  ' フォントネーム
-    SaveSetting(appName, sectionName, "NoLinkTextFontBold", CStr(IIf(noLinkFontBold, "1", "0")).ToString)  ' 太字TrueFalse
-    SaveSetting(appName, sectionName, "NoLinkTextFontItalic", CStr(IIf(noLinkFontItalic, "1", "0")).ToString)  ' イタリックTrueFalse
+    SaveSetting(appName, sectionName, "NoLinkTextFontBold", CStr(IIf(noLinkFontBold, "1", "0")))  ' 太字TrueFalse
+    SaveSetting(appName, sectionName, "NoLinkTextFontItalic", CStr(IIf(noLinkFontItalic, "1", "0")))  ' イタリックTrueFalse
     SaveSetting(appName, sectionName, "NoLinkTextFontSize", noLinkFontSize.ToString)  ' フォントサイズ
 
     SaveSetting(appName, sectionName, "TitleTopAndBottomMargin", Me.TitleTopAndBottomMargin.ToString)
@@ -205,7 +205,7 @@ Public Class DisplaySettings
 
     ' These internal values are written back too, so a save replaces whatever is stored with the
     ' in-memory values.
-    SaveSetting(appName, sectionName, "ShowTipString", CStr(IIf(Me.ShowTipString, "1", "0")).ToString)
+    SaveSetting(appName, sectionName, "ShowTipString", CStr(IIf(Me.ShowTipString, "1", "0")))
     SaveSetting(appName, sectionName, "SimultaneousCount", Me.SimultaneousCount.ToString)
     SaveSetting(appName, sectionName, "ThumbnailUpdateTime", Me.ThumbnailUpdateTime.ToString)
 
