@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 19: the capture button picks another window and shows its live image in the bottom band.
+''' The capture button picks another window and shows its live image in the bottom band.
 ''' </summary>
 Public Class CaptureTests
 

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 5 to 10: adding, editing, deleting, moving, marking read and opening feeds.
+''' Adding, editing, deleting, moving, marking read and opening feeds.
 ''' </summary>
 Public Class FeedEditTests
 

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 20: the timed message box.
+''' The timed message box.
 ''' </summary>
 Public Class MessageTests
 

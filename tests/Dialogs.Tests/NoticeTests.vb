@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 2 and 3: what the notice feed's answer makes the program do.
+''' What the notice feed's answer makes the program do.
 ''' </summary>
 Public Class NoticeTests
 

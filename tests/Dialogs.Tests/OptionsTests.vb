@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 11 and 12: the options dialog and the About dialog, opened from the tray menu.
+''' The options dialog and the About dialog, opened from the tray menu.
 ''' </summary>
 Public Class OptionsTests
 

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 1 and 14: the start reads the window state, the theme and the stored feeds and fetches
+''' The start reads the window state, the theme and the stored feeds and fetches
 ''' them with the notice feed first; the close writes them back for the next start.
 ''' </summary>
 Public Class StartTests

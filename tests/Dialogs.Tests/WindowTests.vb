@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 13 and 15 to 18: the window is moved, resized, faded, docked, scrolled and zoomed with
+''' The window is moved, resized, faded, docked, scrolled and zoomed with
 ''' real mouse and key input.
 ''' </summary>
 Public Class WindowTests
