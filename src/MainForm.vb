@@ -408,7 +408,7 @@ Partial Public Class MainForm
         Dim index As Integer = 0
         ' The loop runs from 0 to the stored count inclusive. Index 0 is the built-in notice feed
         ' and is never read from the registry.
-        For index = 0 To CInt(GetSetting(My.Application.Info.AssemblyName, "feed", "count", "0").ToString())
+        For index = 0 To CInt(GetSetting(My.Application.Info.AssemblyName, "feed", "count", "0"))
             Dim beforeTitle As String = ""
             Dim records() As AppGlobals.ArticleRecord = {}
             Dim options As AppGlobals.ReaderOptions
@@ -433,12 +433,12 @@ Partial Public Class MainForm
                 ' Registry value names do not all match the field names. For example, IsTitleFixed
                 ' is stored as "TitleFix" and UpdateInterval as "Timer".
                 ' OnFormClosing must write the same names.
-                options.IsTitleFixed = CInt(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "TitleFix", "0").ToString()) = 1
-                options.FixedTitle = GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "TitleByFix", "").ToString()
-                options.Url = GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "Url", "").ToString()
-                options.UpdateInterval = CInt(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "Timer", "10").ToString())
-                options.MaxCount = CInt(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "MaxCount", "10").ToString())
-                options.BoldWords = GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "BoldString", "").ToString()
+                options.IsTitleFixed = CInt(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "TitleFix", "0")) = 1
+                options.FixedTitle = GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "TitleByFix", "")
+                options.Url = GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "Url", "")
+                options.UpdateInterval = CInt(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "Timer", "10"))
+                options.MaxCount = CInt(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "MaxCount", "10"))
+                options.BoldWords = GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "BoldString", "")
 
                 ' Lists are kept tab-separated. A stored value with no tab at all has its spaces
                 ' turned into tabs.
@@ -446,22 +446,22 @@ Partial Public Class MainForm
                     options.BoldWords = options.BoldWords.Replace(" ", vbTab)
                 End If
 
-                options.OnlyBold = CInt(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "OnlyBold", "0").ToString()) = 1
-                options.OnlyBoldFormatIsNormal = CInt(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "OnlyBoldFormatIsNormal", "1").ToString()) = 1
-                options.HideWords = GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "HideString", "").ToString()
+                options.OnlyBold = CInt(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "OnlyBold", "0")) = 1
+                options.OnlyBoldFormatIsNormal = CInt(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "OnlyBoldFormatIsNormal", "1")) = 1
+                options.HideWords = GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "HideString", "")
                 If options.HideWords <> "" AndAlso options.HideWords.IndexOf(vbTab) = -1 Then
                     options.HideWords = options.HideWords.Replace(" ", vbTab)
                 End If
-                options.WordWrap = CInt(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "Wardrap", "1").ToString()) = 1
-                options.NoCache = CInt(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "ExParam", "1").ToString()) = 1
+                options.WordWrap = CInt(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "Wardrap", "1")) = 1
+                options.NoCache = CInt(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "ExParam", "1")) = 1
                 records = {}
             End If
 
             If records Is Nothing Then
                 records = {}
             End If
-            lastUpdate.ReadUntil = CDate(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "KidokuTime", Date.MinValue.ToString()).ToString())
-            beforeTitle = GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "BeforeGetTitle", "").ToString()
+            lastUpdate.ReadUntil = CDate(GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "KidokuTime", Date.MinValue.ToString()))
+            beforeTitle = GetSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "BeforeGetTitle", "")
             ' A future checked time on the notice feed is reset to Date.MinValue.
             If index = 0 And lastUpdate.ReadUntil > Now Then
                 lastUpdate.ReadUntil = Date.MinValue
@@ -1256,7 +1256,7 @@ Partial Public Class MainForm
         Dim index As Integer
         ' Registry slots from the current feed count up to the old stored count are removed, so
         ' deleted feeds are not read back at the next start.
-        For index = feedCount To CInt(GetSetting(My.Application.Info.AssemblyName, "feed", "count", "0").ToString()) - 1
+        For index = feedCount To CInt(GetSetting(My.Application.Info.AssemblyName, "feed", "count", "0")) - 1
             Try
                 DeleteSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString())
             Catch ex As Exception
@@ -1281,7 +1281,7 @@ Partial Public Class MainForm
                 SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "ExParam", IIf(_feeds(index)._session.Options.NoCache, "1", "0").ToString())
             End If
             SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "KidokuTime", _feeds(index)._session.LastChecked.ReadUntil.ToString())
-            SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "BeforeGetTitle", _feeds(index)._session.Channel.Title.ToString())
+            SaveSetting(My.Application.Info.AssemblyName, "feed\" & index.ToString(), "BeforeGetTitle", _feeds(index)._session.Channel.Title)
         Next
 
         'レジストリ書き込み
@@ -1306,7 +1306,7 @@ Partial Public Class MainForm
         UpdateMenuStates()
     End Sub
 
-    Private Sub OnFormBoundsChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub OnFormResize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
         SyncBackgroundForm()
     End Sub
 
