@@ -757,14 +757,12 @@ Public Class FeedPanel
 
             Dim req As System.Net.HttpWebRequest = Nothing
             Dim res As System.Net.HttpWebResponse = Nothing
-            Dim strResCd As String          '応答コード
 
             Try
                 req = CType(WebRequest.Create(strUrl), HttpWebRequest)
                 req.Timeout = 10000
                 req.Method = "HEAD"
                 res = CType(req.GetResponse(), HttpWebResponse)
-                strResCd = res.StatusCode.ToString
 
                 Exit Do         '正常時終了
             Catch ex As Exception
